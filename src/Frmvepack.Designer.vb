@@ -1,0 +1,54 @@
+Partial Class FRMVEPACK
+    Inherits SytaVan.FRM__CHIL
+
+    Public WithEvents pnPack As SytaVan.NTSPanel
+    Public WithEvents edTp_note As SytaVan.NTSMemoBox
+    Public WithEvents tlbZoom As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecNuovo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecAggiorna As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecCancella As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRecRipristina As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDividi As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbImposta As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbGenera As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampa As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampaVideo As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbStampaPDF As SytaVan.NTSBarButtonItem
+    Public WithEvents lbTitolo As SytaVan.NTSLabel
+    Public WithEvents tsCorpo As SytaVan.NTSTabPage
+    Public WithEvents tsPiede As SytaVan.NTSTabPage
+    Public WithEvents tlbStrumenti As SytaVan.NTSBarSubItem
+    Public WithEvents tlbImpostaStp As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbSeleziona As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDeseleziona As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDaDocu As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDaOrdine As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDaPacking As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbDaNiente As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbRileva As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrnEti As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrnAll As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrnscreenEti As SytaVan.NTSBarButtonItem
+    Public WithEvents tlbPrnscreenAll As SytaVan.NTSBarButtonItem
+    Public WithEvents pnPiede As SytaVan.NTSPanel
+    Public WithEvents pnCorpo As SytaVan.NTSPanel
+    Public WithEvents edTp_riferim As SytaVan.NTSTextBoxStr
+    Public WithEvents edTp_conto As SytaVan.NTSTextBoxNum
+    Public WithEvents edTp_datdoc As SytaVan.NTSTextBoxData
+    Public WithEvents lbDescrizione As SytaVan.NTSLabel
+    Public WithEvents lbRiferimenti As SytaVan.NTSLabel
+    Public WithEvents lbClifor As SytaVan.NTSLabel
+    Public WithEvents lbDatdoc As SytaVan.NTSLabel
+    Public WithEvents fmDadocu As SytaVan.NTSGroupBox
+    Public WithEvents edTp_mmnumdoc As SytaVan.NTSTextBoxNum
+    Public WithEvents edTp_mmserie As SytaVan.NTSTextBoxStr
+    Public WithEvents edTp_mmtipork As SytaVan.NTSTextBoxStr
+    Public WithEvents edTp_mmanno As SytaVan.NTSTextBoxNum
+    Public WithEvents lbBarra As SytaVan.NTSLabel
+    Public WithEvents lbSerie As SytaVan.NTSLabel
+    Public WithEvents lbTipo As SytaVan.NTSLabel
+    Public WithEvents lbAnno As SytaVan.NTSLabel
+    Public WithEvents lbDesctipo As SytaVan.NTSLabel
+    Public WithEvents fmAccompagnatori As SytaVan.NTSGroupBox
+    Public WithEvents edTp_coddest2 As SytaVan.NTSTextBoxNum
+End Class
