@@ -5,7 +5,7 @@ Imports SytaVan.CLE__MAG
 Imports SytaVan.COSTCOL
 Imports SytaVan.CLE__PATB
 Imports SytaVan.CLE__CLDP
-Imports SytaVan.SOLNONEXEnum
+Imports SytaVan.NTSEnum
 
 Partial Public Class FRMVEPACK
     Inherits FRM__CHIL
@@ -100,7 +100,7 @@ Partial Public Class FRMVEPACK
             End Select
         Catch ex
             If bCallYeah Then
-                SOLNONEXFormAddDataBinding(dcTestPac, Me)
+                NTSFormAddDataBinding(dcTestPac, Me)
             End If
             strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
@@ -153,13 +153,13 @@ Partial Public Class FRMVEPACK
                 NTSZOOM.ZoomStrIn("ZOOMDESTDIV", DittaCorrente, oClePatb)
                 If edTp_coddest.Focused = True Then
                     ' The field is changed only if the lookup returned a different code.
-                    If NTSZOOM.strIn <> edTp_coddest.Text Then edTp_coddest.SOLNONEXTextDB = NTSZOOM.strIn
+                    If NTSZOOM.strIn <> edTp_coddest.Text Then edTp_coddest.NTSTextDB = NTSZOOM.strIn
                 Else
-                    If NTSZOOM.strIn <> edTp_coddest2.Text Then edTp_coddest2.SOLNONEXTextDB = NTSZOOM.strIn
+                    If NTSZOOM.strIn <> edTp_coddest2.Text Then edTp_coddest2.NTSTextDB = NTSZOOM.strIn
                 End If
             Else
                 ' Any other field uses the standard lookup.
-                SOLNONEXCallStandardZoom()
+                NTSCallStandardZoom()
             End If
 
         Catch ex As Exception
@@ -180,7 +180,7 @@ Partial Public Class FRMVEPACK
     Public Overridable Sub tlbRecNuovo_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) _
         Handles tlbRecNuovo.ItemClick
         Try
-            grvPack.SOLNONEXNuovo("")
+            grvPack.NTSNuovo("")
 
         Catch ex As Exception
             Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -192,12 +192,12 @@ Partial Public Class FRMVEPACK
         Dim nCanc As Integer
         Dim ex As Exception, strErr As String
         Try
-            If grvPack.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
+            If grvPack.NTSGetCurrentDataRow Is Nothing Then Exit Sub
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128710447775337910, "Eliminare la riga corrente?")) = DialogResult.Yes Then
                 ' The row count is taken before the delete. If it is the same afterwards, no row
                 ' was removed, and the grid rows are restored.
                 nCanc = grvPack.RowCount
-                grvPack.SOLNONEXDeleteRigaCorrente(dcMovPac, False, Nothing)
+                grvPack.NTSDeleteRigaCorrente(dcMovPac, False, Nothing)
                 If nCanc = grvPack.RowCount Then oClePack.RipristinaMov(dcMovPac.Position, dcMovPac.Filter)
             End If
 
@@ -218,8 +218,8 @@ Partial Public Class FRMVEPACK
         Dim drTmp As DataRow
         Dim i As Integer
         Try
-            If grvPack.SOLNONEXGetCurrentDataRow Is Nothing Then Exit Sub
-            drTmp = grvPack.SOLNONEXGetCurrentDataRow
+            If grvPack.NTSGetCurrentDataRow Is Nothing Then Exit Sub
+            drTmp = grvPack.NTSGetCurrentDataRow
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128695949938250391, "Ripristinare la riga corrente?")) = DialogResult.Yes Then
                 If dttMovPacTmp.Columns.Contains("mp_riga") = True Then
                     ' The current row is looked up in the saved copy by mp_riga. A row with no
