@@ -14,8 +14,11 @@ pg_ctlcluster "$pgver" main start 2>/dev/null || true
 for _ in $(seq 30); do pg_isready -q -h 127.0.0.1 && break; sleep 1; done
 sql() { su postgres -c "psql -tAc \"$1\""; }
 [ "$(sql "SELECT 1 FROM pg_roles WHERE rolname='sytavan'")" = 1 ] || sql "CREATE ROLE sytavan LOGIN PASSWORD 'sytavan'"
-[ "$(sql "SELECT 1 FROM pg_database WHERE datname='sytavan'")" = 1 ] || su postgres -c "createdb -O sytavan sytavan"
-PGOPTIONS=--client-min-messages=warning PGPASSWORD=sytavan psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U sytavan -d sytavan -f src/schema.sql
+# the program's database, and the tests' own
+for db in sytavan sytavan_test; do
+  [ "$(sql "SELECT 1 FROM pg_database WHERE datname='$db'")" = 1 ] || su postgres -c "createdb -O sytavan $db"
+  PGOPTIONS=--client-min-messages=warning PGPASSWORD=sytavan psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -U sytavan -d $db -f src/schema.sql
+done
 dotnet build src/SytaVan.vbproj -nologo -v q -clp:ErrorsOnly
 [ "${1:-}" = test ] || exit 0
 dotnet build tests/SytaVan.Tests.vbproj -nologo -v q -clp:ErrorsOnly

@@ -260,6 +260,8 @@ Namespace Global.DevExpress.XtraBars
                 AddLinks(oBar.tsBar.Items, oBar.LinksPersistInfo, True, Nothing)
                 ' Last in Controls = docked first, so the bar stays above the Fill-docked panels.
                 oForm.Controls.Add(oBar.tsBar)
+                ' The designed layout leaves room for one bar row: the form grows by the rows the wrapped captions add.
+                oForm.Height += Math.Max(0, oBar.tsBar.GetPreferredSize(New Size(oForm.ClientSize.Width, 0)).Height - 25)
             Next
         End Sub
 
@@ -297,6 +299,8 @@ Namespace Global.DevExpress.XtraBars
         Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
             If m.Msg <> &H100 AndAlso m.Msg <> &H104 Then Return False
             Dim ctl As Control = Control.FromChildHandle(m.HWnd)
+            ' with no focused window (e.g. after the focused control was hidden) the keys go to the active form
+            If ctl Is Nothing AndAlso m.HWnd = IntPtr.Zero Then ctl = System.Windows.Forms.Form.ActiveForm
             If ctl Is Nothing OrElse oForm Is Nothing OrElse (ctl IsNot oForm AndAlso ctl.FindForm() IsNot oForm) Then Return False
             Return RunShortcut(CType(m.WParam.ToInt32() And &HFFFF, Keys) Or Control.ModifierKeys)
         End Function

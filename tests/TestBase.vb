@@ -19,6 +19,13 @@ Public Class TestApp
     Messaggi.Add(strMsg)
     Return If(Risposte.Count > 0, Risposte.Dequeue, DialogResult.Yes)
   End Function
+  ''' <summary>The tests work on their own database, sytavan_test, beside the program's.</summary>
+  Public Overrides Function NTSDbConnection() As Npgsql.NpgsqlConnection
+    Dim cs As New Npgsql.NpgsqlConnectionStringBuilder(Configuration.ConfigurationManager.ConnectionStrings("SytaVan").ConnectionString) With {.Database = "sytavan_test"}
+    Dim conn As New Npgsql.NpgsqlConnection(cs.ConnectionString)
+    conn.Open()
+    Return conn
+  End Function
   Public Overrides Function InputBoxNew(ByVal strPrompt As String, ByVal strDefault As String, ByVal strTipo As String, ByVal bPassword As Boolean) As String
     Messaggi.Add(strPrompt)
     Return strInput
