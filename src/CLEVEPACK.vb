@@ -252,80 +252,75 @@ Public Class CLEVEPACK
     Return CLN__STD.NTSCDate(If(dtt.Rows.Count = 0, Nothing, dtt.Rows(0)(0)))
   End Function
 
-  ''' <summary>Saves the header. A new list whose number was taken meanwhile takes the next free number (bNumChanged, lNumNuovo).</summary>
-  Public Overridable Function SalvaTestPac(ByVal bCancella As Boolean, ByVal bNuovo As Boolean) As Boolean
-    Dim dttTest As DataTable = dsShared.Tables("TESTPAC")
-    If bCancella Then Return CancellaPac(dttTest)
-    Dim dr As DataRow = dttTest.Rows(0)
+  ''' <summary>Runs azione in one transaction; an error is told through RemoteEvent and gives False.</summary>
+  Protected Function Transazione(ByVal azione As Action(Of Npgsql.NpgsqlConnection, Npgsql.NpgsqlTransaction)) As Boolean
     Try
-      dr.EndEdit()
-      bNumChanged = False
       Using conn As Npgsql.NpgsqlConnection = oApp.NTSDbConnection(), tr As Npgsql.NpgsqlTransaction = conn.BeginTransaction
-        If bNuovo AndAlso Esiste("TESTPAC", "", CInt(dr("tp_anno")), CStr(dr("tp_serie")), CInt(dr("tp_numdoc"))) Then
-          lNumNuovo = ProssimoNumeroPac(CInt(dr("tp_anno")), CStr(dr("tp_serie")))
-          dr("tp_numdoc") = lNumNuovo
-          lNumPack = lNumNuovo
-          bNumChanged = True
-          Messaggio("INFO", "Il numero della packing list è stato usato da un altro utente: la packing list prende il numero " & lNumNuovo & ".")
-        End If
-        dr("tp_ultagg") = Now
-        If Not bNuovo Then
-          Comando(conn, tr, "DELETE FROM testpac WHERE codditt = @p0 AND tp_anno = @p1 AND tp_serie = @p2 AND tp_numdoc = @p3",
-                  New Object() {strDittaCorrente, dr("tp_anno"), dr("tp_serie"), dr("tp_numdoc")}).ExecuteNonQuery()
-        End If
-        Inserisci(conn, tr, "testpac", dttTest)
+        azione(conn, tr)
         tr.Commit()
       End Using
-      dttTest.AcceptChanges()
       Return True
     Catch ex As Exception
       Messaggio("ERR", ex.Message)
       Return False
     End Try
+  End Function
+
+  ''' <summary>Saves the header. A new list whose number was taken meanwhile takes the next free number (bNumChanged, lNumNuovo).</summary>
+  Public Overridable Function SalvaTestPac(ByVal bCancella As Boolean, ByVal bNuovo As Boolean) As Boolean
+    Dim dttTest As DataTable = dsShared.Tables("TESTPAC")
+    If bCancella Then Return CancellaPac(dttTest)
+    Dim dr As DataRow = dttTest.Rows(0)
+    dr.EndEdit()
+    bNumChanged = False
+    If Not Transazione(Sub(conn, tr)
+                         If bNuovo AndAlso Esiste("TESTPAC", "", CInt(dr("tp_anno")), CStr(dr("tp_serie")), CInt(dr("tp_numdoc"))) Then
+                           lNumNuovo = ProssimoNumeroPac(CInt(dr("tp_anno")), CStr(dr("tp_serie")))
+                           dr("tp_numdoc") = lNumNuovo
+                           lNumPack = lNumNuovo
+                           bNumChanged = True
+                           Messaggio("INFO", "Il numero della packing list è stato usato da un altro utente: la packing list prende il numero " & lNumNuovo & ".")
+                         End If
+                         dr("tp_ultagg") = Now
+                         If Not bNuovo Then
+                           Comando(conn, tr, "DELETE FROM testpac WHERE codditt = @p0 AND tp_anno = @p1 AND tp_serie = @p2 AND tp_numdoc = @p3",
+                                   New Object() {strDittaCorrente, dr("tp_anno"), dr("tp_serie"), dr("tp_numdoc")}).ExecuteNonQuery()
+                         End If
+                         Inserisci(conn, tr, "testpac", dttTest)
+                       End Sub) Then Return False
+    dttTest.AcceptChanges()
+    Return True
   End Function
 
   ''' <summary>Saves the rows: those stored for the list are replaced by the rows of MOVPAC, with the header's keys.</summary>
   Public Overridable Function SalvaMovpac(ByVal bCancella As Boolean) As Boolean
     Dim drTest As DataRow = dsShared.Tables("TESTPAC").Rows(0)
     Dim dttMov As DataTable = dsShared.Tables("MOVPAC")
-    Try
-      For Each dr As DataRow In dttMov.Rows
-        If dr.RowState = DataRowState.Deleted Then Continue For
-        dr("codditt") = strDittaCorrente
-        dr("mp_anno") = drTest("tp_anno")
-        dr("mp_serie") = drTest("tp_serie")
-        dr("mp_numdoc") = drTest("tp_numdoc")
-        dr("mp_ultagg") = Now
-        If bLottoNew Then dr("mp_lottox") = CLN__STD.NTSCStr(dr("xx_lottox")) Else dr("mp_lotto") = CLN__STD.NTSCInt(dr("xx_lottox"))
-      Next
-      Using conn As Npgsql.NpgsqlConnection = oApp.NTSDbConnection(), tr As Npgsql.NpgsqlTransaction = conn.BeginTransaction
-        Comando(conn, tr, "DELETE FROM movpac WHERE codditt = @p0 AND mp_anno = @p1 AND mp_serie = @p2 AND mp_numdoc = @p3",
-                New Object() {strDittaCorrente, drTest("tp_anno"), drTest("tp_serie"), drTest("tp_numdoc")}).ExecuteNonQuery()
-        If Not bCancella Then Inserisci(conn, tr, "movpac", dttMov)
-        tr.Commit()
-      End Using
-      dttMov.AcceptChanges()
-      Return True
-    Catch ex As Exception
-      Messaggio("ERR", ex.Message)
-      Return False
-    End Try
+    For Each dr As DataRow In dttMov.Rows
+      If dr.RowState = DataRowState.Deleted Then Continue For
+      dr("codditt") = strDittaCorrente
+      dr("mp_anno") = drTest("tp_anno")
+      dr("mp_serie") = drTest("tp_serie")
+      dr("mp_numdoc") = drTest("tp_numdoc")
+      dr("mp_ultagg") = Now
+      If bLottoNew Then dr("mp_lottox") = CLN__STD.NTSCStr(dr("xx_lottox")) Else dr("mp_lotto") = CLN__STD.NTSCInt(dr("xx_lottox"))
+    Next
+    If Not Transazione(Sub(conn, tr)
+                         Comando(conn, tr, "DELETE FROM movpac WHERE codditt = @p0 AND mp_anno = @p1 AND mp_serie = @p2 AND mp_numdoc = @p3",
+                                 New Object() {strDittaCorrente, drTest("tp_anno"), drTest("tp_serie"), drTest("tp_numdoc")}).ExecuteNonQuery()
+                         If Not bCancella Then Inserisci(conn, tr, "movpac", dttMov)
+                       End Sub) Then Return False
+    dttMov.AcceptChanges()
+    Return True
   End Function
 
   Public Overridable Function CancellaPac(ByVal dttTestPac As DataTable) As Boolean
     Dim dr As DataRow = dttTestPac.Rows(0)
     Dim aChiave() As Object = {strDittaCorrente, dr("tp_anno"), dr("tp_serie"), dr("tp_numdoc")}
-    Try
-      Using conn As Npgsql.NpgsqlConnection = oApp.NTSDbConnection(), tr As Npgsql.NpgsqlTransaction = conn.BeginTransaction
-        Comando(conn, tr, "DELETE FROM movpac WHERE codditt = @p0 AND mp_anno = @p1 AND mp_serie = @p2 AND mp_numdoc = @p3", aChiave).ExecuteNonQuery()
-        Comando(conn, tr, "DELETE FROM testpac WHERE codditt = @p0 AND tp_anno = @p1 AND tp_serie = @p2 AND tp_numdoc = @p3", aChiave).ExecuteNonQuery()
-        tr.Commit()
-      End Using
-      Return True
-    Catch ex As Exception
-      Messaggio("ERR", ex.Message)
-      Return False
-    End Try
+    Return Transazione(Sub(conn, tr)
+                         Comando(conn, tr, "DELETE FROM movpac WHERE codditt = @p0 AND mp_anno = @p1 AND mp_serie = @p2 AND mp_numdoc = @p3", aChiave).ExecuteNonQuery()
+                         Comando(conn, tr, "DELETE FROM testpac WHERE codditt = @p0 AND tp_anno = @p1 AND tp_serie = @p2 AND tp_numdoc = @p3", aChiave).ExecuteNonQuery()
+                       End Sub)
   End Function
 
   Public Overridable Sub Ripristina(ByVal nPosition As Integer, ByVal strFilter As String)
