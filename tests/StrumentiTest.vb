@@ -116,8 +116,12 @@ Public Class StrumentiTest
   End Sub
 
   <Test>
-  Public Sub ZoomDeiLotti()
+  Public Sub ZoomDeiLottiEDelleDestinazioni()
+    Righe().Rows(0)("mp_codart") = ""
     Fuoco(0, frm.xx_lottox)
+    Clic(frm.tlbZoom)
+    Assert.That(oApp.Messaggi, [Is].EqualTo({"Indicare prima il codice articolo"}))
+    Righe().Rows(0)("mp_codart") = "A1"
     ConDialoghi(Sub() Clic(frm.tlbZoom), Sub(f)
                                            Dim lv As ListView = f.Controls.OfType(Of ListView).First
                                            Assert.That(lv.Items.Count, [Is].EqualTo(1))
@@ -125,5 +129,17 @@ Public Class StrumentiTest
                                            f.AcceptButton.PerformClick()
                                          End Sub)
     Assert.That(Righe().Rows(0)("xx_lottox"), [Is].EqualTo("55"))
+    ' su una destinazione: quelle del conto della testata
+    frm.edTp_conto.NTSTextDB = "100"
+    Fuoco(0, frm.mp_codart)
+    frm.tsPack.SelectedTabPageIndex = 2
+    frm.edTp_coddest2.Focus()
+    ConDialoghi(Sub() Clic(frm.tlbZoom), Sub(f)
+                                           Dim lv As ListView = f.Controls.OfType(Of ListView).First
+                                           Assert.That(lv.Items.Count, [Is].EqualTo(2))
+                                           lv.Items(1).Selected = True
+                                           f.AcceptButton.PerformClick()
+                                         End Sub)
+    Assert.That({frm.edTp_coddest.Text, frm.edTp_coddest2.Text}, [Is].EqualTo({"0", "2"}))
   End Sub
 End Class
