@@ -21,10 +21,6 @@ Public Class PrelievoTest
     ConDialoghi(Sub() Clic(frm.tlbNuovo), {Numero(lNumero)}.Concat(aSorgente).ToArray)
   End Sub
 
-  Private Function Colonne(ByVal ParamArray aCol() As String) As String()
-    Return Righe().Select("", "mp_riga").Select(Function(r) String.Join("|", aCol.Select(Function(c) Testo(r(c))))).ToArray
-  End Function
-
   Private Sub SalvaERiapri(ByVal lNumero As Integer)
     frm.bChiudiAlSalvataggio = True
     Clic(frm.tlbSalva)

@@ -24,10 +24,6 @@ Public Class StrumentiTest
     Next
   End Sub
 
-  Private Function Colonne(ByVal ParamArray aCol() As String) As String()
-    Return Righe().Select("", "mp_riga").Select(Function(r) String.Join("|", aCol.Select(Function(c) Testo(r(c))))).ToArray
-  End Function
-
   Private Sub SalvaERiapri()
     frm.bChiudiAlSalvataggio = True
     Clic(frm.tlbSalva)

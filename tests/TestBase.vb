@@ -147,6 +147,11 @@ Public MustInherit Class TestBase
     Application.DoEvents()
   End Sub
 
+  ''' <summary>The rows of the list by row number, each as its columns' values joined by "|".</summary>
+  Protected Function Colonne(ByVal ParamArray aCol() As String) As String()
+    Return Righe().Select("", "mp_riga").Select(Function(r) String.Join("|", aCol.Select(Function(c) Testo(r(c))))).ToArray
+  End Function
+
   Protected Function Righe() As DataTable
     Return frm.dsPack.Tables("MOVPAC")
   End Function
