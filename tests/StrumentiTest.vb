@@ -111,6 +111,16 @@ Public Class StrumentiTest
     Assert.That(Colonne("mp_numpack"), [Is].EqualTo({"", "PK000000001", ""}))
   End Sub
 
+  ''' <summary>Answers the zoom window: it lists nRighe rows, row nScelta is picked.</summary>
+  Private Shared Function Scegli(ByVal nRighe As Integer, ByVal nScelta As Integer) As Action(Of Form)
+    Return Sub(f)
+             Dim lv As ListView = f.Controls.OfType(Of ListView).First
+             Assert.That(lv.Items.Count, [Is].EqualTo(nRighe))
+             lv.Items(nScelta).Selected = True
+             f.AcceptButton.PerformClick()
+           End Sub
+  End Function
+
   <Test>
   Public Sub ZoomDeiLottiEDelleDestinazioni()
     Righe().Rows(0)("mp_codart") = ""
@@ -118,24 +128,14 @@ Public Class StrumentiTest
     Clic(frm.tlbZoom)
     Assert.That(oApp.Messaggi, [Is].EqualTo({"Indicare prima il codice articolo"}))
     Righe().Rows(0)("mp_codart") = "A1"
-    ConDialoghi(Sub() Clic(frm.tlbZoom), Sub(f)
-                                           Dim lv As ListView = f.Controls.OfType(Of ListView).First
-                                           Assert.That(lv.Items.Count, [Is].EqualTo(1))
-                                           lv.Items(0).Selected = True
-                                           f.AcceptButton.PerformClick()
-                                         End Sub)
+    ConDialoghi(Sub() Clic(frm.tlbZoom), Scegli(1, 0))
     Assert.That(Righe().Rows(0)("xx_lottox"), [Is].EqualTo("55"))
     ' su una destinazione: quelle del conto della testata
     frm.edTp_conto.NTSTextDB = "100"
     Fuoco(0, frm.mp_codart)
     frm.tsPack.SelectedTabPageIndex = 2
     frm.edTp_coddest2.Focus()
-    ConDialoghi(Sub() Clic(frm.tlbZoom), Sub(f)
-                                           Dim lv As ListView = f.Controls.OfType(Of ListView).First
-                                           Assert.That(lv.Items.Count, [Is].EqualTo(2))
-                                           lv.Items(1).Selected = True
-                                           f.AcceptButton.PerformClick()
-                                         End Sub)
+    ConDialoghi(Sub() Clic(frm.tlbZoom), Scegli(2, 1))
     Assert.That({frm.edTp_coddest.Text, frm.edTp_coddest2.Text}, [Is].EqualTo({"0", "2"}))
   End Sub
 End Class
