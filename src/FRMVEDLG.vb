@@ -49,7 +49,7 @@ Public Class FRMVEDLG
   End Function
 
   Private Sub cmdOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOk.Click
-    If Not Conferma() Then Return
+    If Not ValidaLastControl() OrElse Not Conferma() Then Return
     bOk = True
     DialogResult = DialogResult.OK
     Close()

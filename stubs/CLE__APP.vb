@@ -8,8 +8,9 @@ Public Class CLE__APP
     Public InfoError As Object
     Public ErrorLogFile As String = ""
 
+    ' No translations: the text as it is, without the | that mark its variable parts.
     Public Function Tr(ByVal oForm As Object, ByVal lCod As Long, ByVal strText As String) As String
-        Return strText
+        Return strText.Replace("|", "")
     End Function
 
     Protected ReadOnly Property strCaption As String

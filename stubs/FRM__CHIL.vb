@@ -1,4 +1,5 @@
 ' Stand-in for the host's base child window (FRM__CHIL): a plain Form with the helpers the module calls; not the real product.
+' F1 opens the window's help in its plainest form, a message naming it: no help file ships with the stand-in.
 Public Class FRM__CHIL
     Inherits Form
 
@@ -71,27 +72,29 @@ Public Class FRM__CHIL
         Return ctl
     End Function
 
-    ' Commits the edit in progress: the focused control, the grids' cell/row and the bound rows.
-    Public Sub ValidaLastControl()
-        Dim ctl As Control = ControlloAttivo()
+    ' Commits the edit in progress: the focused control, the grids' cell/row and the bound rows. False: a part refused it.
+    Public Function ValidaLastControl() As Boolean
+        Dim ctl As Control = ControlloAttivo(), bOk As Boolean = True
         If Type.GetType("Mono.Runtime") Is Nothing Then
-            Me.Validate()
+            bOk = Me.Validate()
         ElseIf ctl IsNot Nothing Then
             ' Mono's ContainerControl.Validate does nothing: the focused control gets its Validating/Validated here
             Dim eArgs As New System.ComponentModel.CancelEventArgs
             Dim fl As System.Reflection.BindingFlags = System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic
             GetType(Control).GetMethod("OnValidating", fl).Invoke(ctl, New Object() {eArgs})
-            If Not eArgs.Cancel Then GetType(Control).GetMethod("OnValidated", fl).Invoke(ctl, New Object() {EventArgs.Empty})
+            bOk = Not eArgs.Cancel
+            If bOk Then GetType(Control).GetMethod("OnValidated", fl).Invoke(ctl, New Object() {EventArgs.Empty})
         End If
         For Each grd As NTSGrid In TrovaControlli(Of NTSGrid)(Me)
-            If grd.MainView IsNot Nothing Then grd.MainView.UpdateCurrentRow()
+            If grd.MainView IsNot Nothing AndAlso Not grd.MainView.UpdateCurrentRow() Then bOk = False
             Dim bs As BindingSource = TryCast(grd.DataSource, BindingSource)
             If bs IsNot Nothing Then bs.EndEdit()
         Next
         For Each bs As BindingSource In lstBsLegati
             bs.EndEdit()
         Next
-    End Sub
+        Return bOk
+    End Function
 
     Public Function NTSNewFormModal(ByVal strNome As String) As Form
         Return CType(Activator.CreateInstance(GetType(FRM__CHIL).Assembly.GetType("SytaVan." & strNome, True, True)), Form)
@@ -150,6 +153,12 @@ Public Class FRM__CHIL
         NTSZOOM.ZoomStrIn(NTSZOOM.NomeZoom(grv.FocusedColumn.NTSZoomTable), DittaCorrente, oPar)
         If NTSZOOM.strIn <> strVal Then grv.SetFocusedValue(NTSZOOM.strIn)
     End Sub
+
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        If keyData <> Keys.F1 Then Return MyBase.ProcessCmdKey(msg, keyData)
+        oApp.MsgBoxInfo("Guida della finestra '" & Text & "' (" & Name & "): nessun file di guida installato.")
+        Return True
+    End Function
 
     Public Overridable Function ResolveField(ByVal strIn As String) As String
         Return strIn

@@ -299,10 +299,15 @@ Namespace Global.DevExpress.XtraBars
         Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
             If m.Msg <> &H100 AndAlso m.Msg <> &H104 Then Return False
             Dim ctl As Control = Control.FromChildHandle(m.HWnd)
-            ' with no focused window (e.g. after the focused control was hidden) the keys go to the active form
-            If ctl Is Nothing AndAlso m.HWnd = IntPtr.Zero Then ctl = System.Windows.Forms.Form.ActiveForm
+            ' With no focused window (a focused control hidden, a message box closed) the keys go to the active form, and
+            ' without a window manager, that makes none active, to the only form shown; the form gets those its shortcuts leave.
+            Dim bSenzaFinestra As Boolean = ctl Is Nothing AndAlso m.HWnd = IntPtr.Zero
+            If bSenzaFinestra Then
+                Dim lstForm As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList
+                ctl = If(System.Windows.Forms.Form.ActiveForm, If(lstForm.Count = 1, lstForm(0), Nothing))
+            End If
             If ctl Is Nothing OrElse oForm Is Nothing OrElse (ctl IsNot oForm AndAlso ctl.FindForm() IsNot oForm) Then Return False
-            Return RunShortcut(CType(m.WParam.ToInt32() And &HFFFF, Keys) Or Control.ModifierKeys)
+            Return RunShortcut(CType(m.WParam.ToInt32() And &HFFFF, Keys) Or Control.ModifierKeys) OrElse (bSenzaFinestra AndAlso ctl.PreProcessMessage(m))
         End Function
 
         ' Shortcut of an enabled, visible item: as a click.

@@ -89,7 +89,7 @@ Public Class NTSTextBox
     Public Property OldEditValue As Object = ""
     Public ReadOnly Property Properties As DevExpress.XtraEditors.EditProperties
     Private bsBind As BindingSource, strColumn As String = ""
-    Private bPull, bPush As Boolean
+    Private bPull, bPush, bNumero As Boolean, dMinimo, dMassimo As Decimal
 
     Public Sub New()
         Properties = New DevExpress.XtraEditors.EditProperties()
@@ -107,6 +107,9 @@ Public Class NTSTextBox
     ' Num: caption, format, length, min, max.
     Public Sub NTSSetParam(ByVal oMenu As CLE__MENU, ByVal strCaption As String, ByVal strFormat As String, ByVal nLen As Integer, ByVal dMin As Decimal, ByVal dMax As Decimal)
         NTSFormat = strFormat
+        bNumero = True
+        dMinimo = dMin
+        dMassimo = dMax
         Pull(False)
     End Sub
 
@@ -238,9 +241,16 @@ Public Class NTSTextBox
         MyBase.OnTextChanged(e)
     End Sub
 
+    ' A numeric box refuses text that is not a number or is out of its range: a message, the value it had back, and the focus stays.
     Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
         MyBase.OnValidating(e)
         If e.Cancel Then Return
+        Dim n As Decimal
+        If bNumero AndAlso Not ((Text.Trim = "" OrElse Decimal.TryParse(Text, Globalization.NumberStyles.Any, Globalization.CultureInfo.CurrentCulture, n)) AndAlso n >= dMinimo AndAlso n <= dMassimo) Then
+            CType(FindForm(), FRM__CHIL).oApp.MsgBoxErr("Valore non valido: inserire un numero compreso tra " & dMinimo & " e " & dMassimo & ".")
+            Text = CStr(OldEditValue)
+            e.Cancel = True
+        End If
         Push()
         Pull(False)
     End Sub

@@ -103,8 +103,8 @@ Public Class NTSGridColumn
 End Class
 
 ' The view: columns, focus, values and events. Rows are read from and written to the grid's BindingSource (or
-' DataTable) at once. The new-item row is a blank row under the data rows: typing in it adds a table row, which
-' counts as the new-item row (no data row yet) until the user leaves it.
+' DataTable) at once. The new-item row is a blank row under the data rows: what is typed in it goes to a new
+' DataRow kept out of the table, which joins the table only when NTSBeforeRowUpdate accepts it.
 Public Class NTSGridView
     Inherits DevExpress.XtraGrid.Views.Base.BaseView
     Public Event NTSBeforeRowUpdate(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowAllowEventArgs)
@@ -182,9 +182,7 @@ Public Class NTSGridView
     ' Data rows only, not the new-item row.
     Public ReadOnly Property RowCount As Integer
         Get
-            Dim n As Integer = DataCount()
-            If n > 0 AndAlso drNew IsNot Nothing AndAlso RowView(n - 1) IsNot Nothing AndAlso RowView(n - 1).Row Is drNew Then n -= 1
-            Return n
+            Return DataCount()
         End Get
     End Property
 
@@ -200,8 +198,9 @@ Public Class NTSGridView
     ' DBNull.Value when there is no such row or column (new-item row included).
     Public Function GetRowCellValue(ByVal nRow As Integer, ByVal oCol As DevExpress.XtraGrid.Columns.GridColumn) As Object
         Dim drv As DataRowView = RowView(nRow)
-        If drv Is Nothing OrElse oCol Is Nothing OrElse Not drv.DataView.Table.Columns.Contains(oCol.FieldName) Then Return DBNull.Value
-        Return If(drv(oCol.FieldName), DBNull.Value)
+        Dim dr As DataRow = If(drv IsNot Nothing, drv.Row, If(nRow = DataCount(), drNew, Nothing))
+        If dr Is Nothing OrElse oCol Is Nothing OrElse Not dr.Table.Columns.Contains(oCol.FieldName) Then Return DBNull.Value
+        Return If(dr(oCol.FieldName), DBNull.Value)
     End Function
 
     Public Function GetFocusedRowCellValue(ByVal oCol As DevExpress.XtraGrid.Columns.GridColumn) As Object
@@ -218,7 +217,7 @@ Public Class NTSGridView
         If Dgv IsNot Nothing AndAlso nRow >= 0 AndAlso nRow < Dgv.Rows.Count Then Dgv.InvalidateRow(nRow)
     End Sub
 
-    ' Writes a cell into its row; in the new-item row it adds the row to the table.
+    ' Writes a cell into its row; in the new-item row into the new row, out of the table.
     Friend Sub PushValue(ByVal nRow As Integer, ByVal oCol As DevExpress.XtraGrid.Columns.GridColumn, ByVal v As Object)
         Dim dtt As DataTable = Table()
         If dtt Is Nothing OrElse oCol Is Nothing OrElse Not dtt.Columns.Contains(oCol.FieldName) Then Return
@@ -231,11 +230,9 @@ Public Class NTSGridView
                 drv.Row(dc) = v
                 drvTouched = drv
             ElseIf nRow = DataCount() AndAlso HasNewItemRow Then
-                Dim dr As DataRow = dtt.NewRow()
-                dr(dc) = v
-                dtt.Rows.Add(dr)
-                drNew = dr
-                drvTouched = RowView(nRow)
+                If drNew Is Nothing Then drNew = dtt.NewRow()
+                drNew(dc) = v
+                If Dgv IsNot Nothing AndAlso nRow < Dgv.Rows.Count Then Dgv.InvalidateRow(nRow)
             End If
             If nRow = nLastRow Then drvLast = drvTouched
         Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException
@@ -244,7 +241,7 @@ Public Class NTSGridView
 
     Public Function NTSGetCurrentDataRow() As DataRow
         Dim drv As DataRowView = RowView(FocusedRowHandle)
-        Return If(drv Is Nothing OrElse drv.Row Is drNew, Nothing, drv.Row)
+        Return If(drv Is Nothing, Nothing, drv.Row)
     End Function
 
     Public ReadOnly Property EditingValue As Object
@@ -368,9 +365,8 @@ Public Class NTSGridView
         Next
     End Sub
 
-    ' Forgets the new-item / changed rows once they are out of the table.
+    ' Forgets the changed row once it is out of the table.
     Friend Sub CheckRows()
-        If drNew IsNot Nothing AndAlso drNew.RowState = DataRowState.Detached Then drNew = Nothing
         If drvTouched IsNot Nothing AndAlso (drvTouched.Row.RowState = DataRowState.Detached OrElse drvTouched.Row.RowState = DataRowState.Deleted) Then drvTouched = Nothing
     End Sub
 
@@ -382,19 +378,25 @@ Public Class NTSGridView
         CheckFocus()
     End Sub
 
-    ' Current cell moved: BeforeRowUpdate for a changed row left (refused = back to it), then the focus events.
+    ' Current cell moved: BeforeRowUpdate for a changed or new row left (refused = back to it), then the focus events.
     Friend Sub CheckFocus()
         If oGrid Is Nothing OrElse oGrid.bRebinding OrElse Dgv.CurrentCell Is Nothing OrElse bInCellChange Then Return
         Dim nRow As Integer = FocusedRowHandle, oCol As NTSGridColumn = FocusedColumn, drv As DataRowView = RowView(nRow)
         Dim bRowChanged As Boolean = nRow <> nLastRow OrElse drv IsNot drvLast
         bInCellChange = True
         Try
-            If bRowChanged AndAlso drvLast IsNot Nothing AndAlso drvLast Is drvTouched AndAlso Not BeforeRowUpdate(drvLast, nLastRow) Then
+            If bRowChanged AndAlso ((drvLast Is Nothing AndAlso drNew IsNot Nothing AndAlso drv IsNot Nothing AndAlso Not AggiungiNuova()) OrElse
+                                    (drvLast IsNot Nothing AndAlso drvLast Is drvTouched AndAlso Not BeforeRowUpdate(drvLast.Row, nLastRow))) Then
                 Dim drvBack As DataRowView = drvLast
                 If Dgv.IsHandleCreated Then Dgv.BeginInvoke(New MethodInvoker(Sub()
                                                                       Dgv.Focus()
-                                                                      MoveTo(List().IndexOf(drvBack), FocusedColumn)
+                                                                      MoveTo(If(drvBack Is Nothing, DataCount(), List().IndexOf(drvBack)), FocusedColumn)
                                                                   End Sub))
+                Return
+            End If
+            ' a new row accepted may have taken its place before the row clicked
+            If drv IsNot Nothing AndAlso List().IndexOf(drv) <> nRow AndAlso Dgv.IsHandleCreated Then
+                Dgv.BeginInvoke(New MethodInvoker(Sub() MoveTo(List().IndexOf(drv), oCol)))
                 Return
             End If
             Dim bs As BindingSource = TryCast(oGrid.DataSource, BindingSource)
@@ -418,13 +420,27 @@ Public Class NTSGridView
     ' Commits the row being typed or changed, as leaving it does (NTSBeforeRowUpdate decides).
     Public Function UpdateCurrentRow() As Boolean
         CloseEditor()
-        If drvTouched Is Nothing OrElse bInRowUpdate Then Return True
-        Return BeforeRowUpdate(drvTouched, List().IndexOf(drvTouched))
+        If bInRowUpdate Then Return True
+        If drNew IsNot Nothing Then Return AggiungiNuova()
+        If drvTouched Is Nothing Then Return True
+        Return BeforeRowUpdate(drvTouched.Row, List().IndexOf(drvTouched))
     End Function
 
-    Private Function BeforeRowUpdate(ByVal drv As DataRowView, ByVal nRow As Integer) As Boolean
+    ' The new row joins the table for NTSBeforeRowUpdate; refused, it is out of the table again, as typed.
+    Private Function AggiungiNuova() As Boolean
+        Dim dr As DataRow = drNew
+        drNew = Nothing
+        dr.Table.Rows.Add(dr)
+        If BeforeRowUpdate(dr, DataCount() - 1) Then Return True
+        drNew = dr.Table.NewRow()
+        drNew.ItemArray = dr.ItemArray
+        dr.Delete()
+        Return False
+    End Function
+
+    Private Function BeforeRowUpdate(ByVal dr As DataRow, ByVal nRow As Integer) As Boolean
         ' a row with nothing pending (e.g. restored meanwhile) has nothing to update
-        If drv.Row.RowState = DataRowState.Unchanged OrElse drv.Row.RowState = DataRowState.Detached Then
+        If dr.RowState = DataRowState.Unchanged OrElse dr.RowState = DataRowState.Detached Then
             drvTouched = Nothing
             Return True
         End If
@@ -435,10 +451,7 @@ Public Class NTSGridView
         Finally
             bInRowUpdate = False
         End Try
-        If a.Allow Then
-            drvTouched = Nothing
-            If drv.Row Is drNew Then drNew = Nothing
-        End If
+        If a.Allow Then drvTouched = Nothing
         Return a.Allow
     End Function
 
@@ -446,16 +459,14 @@ Public Class NTSGridView
     Friend Sub RowValidating(ByVal e As DataGridViewCellCancelEventArgs)
         Dim drv As DataRowView = RowView(e.RowIndex)
         If oGrid.bRebinding OrElse bInRowUpdate OrElse bInCellChange OrElse drv Is Nothing OrElse drv IsNot drvTouched Then Return
-        If Not BeforeRowUpdate(drv, e.RowIndex) Then e.Cancel = True
+        If Not BeforeRowUpdate(drv.Row, e.RowIndex) Then e.Cancel = True
     End Sub
 
     ' Escape on the new-item row being typed drops it.
     Friend Sub CancelNewRow()
-        If drNew Is Nothing OrElse NTSGetCurrentDataRow() IsNot Nothing OrElse RowView(FocusedRowHandle) Is Nothing Then Return
-        Dim dr As DataRow = drNew
+        If drNew Is Nothing OrElse RowView(FocusedRowHandle) IsNot Nothing Then Return
         drNew = Nothing
-        drvTouched = Nothing
-        dr.Delete()
+        Dgv.InvalidateRow(FocusedRowHandle)
     End Sub
 
     ' Click or space on a check cell: toggles between the check and uncheck values.
@@ -655,6 +666,11 @@ Friend Class NTSDataGridView
         Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is Reflection.TargetInvocationException
         End Try
     End Sub
+
+    ' Enter goes to ProcessDialogKey whether or not a cell is being edited (else it moves down).
+    Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
+        Return keyData <> Keys.Enter AndAlso MyBase.IsInputKey(keyData)
+    End Function
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
         If keyData = Keys.Escape Then

@@ -33,4 +33,18 @@ Public Class AvvioTest
     Assert.That(Leggi("SELECT rb_nome, rb_valore FROM regbus WHERE rb_prog = 'BSVEPACK' AND rb_sez = 'RECENT' ORDER BY rb_nome").Select().Select(Function(r) r(0) & "=" & r(1)),
                 [Is].EqualTo({"PrelevaDati=L", "RilevaMisVol=-1"}))
   End Sub
+
+  <Test>
+  Public Sub TastiSenzaFinestraAttiva()
+    ' dopo un messaggio il tasto arriva senza finestra e nessuna è attiva: va alla sola finestra aperta
+    ConDialoghi(Sub() Application.FilterMessage(Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.F3), IntPtr.Zero)), Sub(f) CType(f, FRMVESEPA).cmdAnnulla.PerformClick())
+    Application.FilterMessage(Message.Create(IntPtr.Zero, &H100, New IntPtr(Keys.F1), IntPtr.Zero))
+    Assert.That(oApp.Messaggi, Has.Some.StartsWith("Guida della finestra 'GESTIONE PACKING LIST'"))
+  End Sub
+
+  <Test>
+  Public Sub GuidaApreLaGuidaDellaFinestra()
+    Clic(frm.tlbGuida)
+    Assert.That(oApp.Messaggi, Has.Some.StartsWith("Guida della finestra 'GESTIONE PACKING LIST'"))
+  End Sub
 End Class

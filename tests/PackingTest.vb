@@ -36,6 +36,51 @@ Public Class PackingTest
   End Sub
 
   <Test>
+  Public Sub RigaNuovaRifiutataNonEntraNelleRighe()
+    NuovaVuota(1)
+    RigaGriglia("A1", 2, 10)
+    Clic(frm.tlbRecNuovo)
+    frm.grvPack.SetFocusedRowCellValue(frm.mp_numpack, "P9")
+    Salva()
+    Assert.That(oApp.Messaggi, Has.Some.EqualTo("Il codice articolo non è valido sulla riga '2'."))
+    Assert.That(Leggi("SELECT mp_codart FROM movpac WHERE codditt = @p0", DITTA).Select().Select(Function(r) r(0)), [Is].EqualTo({"A1"}))
+    ' resta da completare sulla riga nuova; con l'articolo entra nella lista
+    Assert.That({frm.grvPack.RowCount, Righe().Rows.Count}, [Is].EqualTo({1, 1}))
+    Assert.That(frm.grvPack.GetFocusedRowCellValue(frm.mp_numpack), [Is].EqualTo("P9"))
+    frm.grvPack.SetFocusedRowCellValue(frm.mp_codart, "A1")
+    Assert.That(frm.ValidaLastControl(), [Is].True)
+    Assert.That(Colonne("mp_numpack", "mp_codart"), [Is].EqualTo({"|A1", "P9|A1"}))
+  End Sub
+
+  <Test>
+  Public Sub InvioPassaAllaColonnaSuccessiva()
+    NuovaVuota(1)
+    frm.tsPack.SelectedTabPageIndex = 1
+    Clic(frm.tlbRecNuovo)
+    frm.grvPack.SetFocusedRowCellValue(frm.mp_numpack, "P1")
+    Dim dgv As DataGridView = frm.grPack.Controls.OfType(Of DataGridView).First
+    Dim nCol As Integer = dgv.CurrentCell.ColumnIndex
+    dgv.PreProcessMessage(Message.Create(dgv.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
+    Assert.That({dgv.CurrentCell.RowIndex, dgv.CurrentCell.ColumnIndex, Righe().Rows.Count}, [Is].EqualTo({0, nCol + 1, 0}))
+  End Sub
+
+  <Test>
+  Public Sub NumeroFuoriIntervalloRifiutato()
+    Clic(frm.tlbDaNiente)
+    Dim aVisto() As Object = Nothing
+    ConDialoghi(Sub() Clic(frm.tlbNuovo), Sub(f)
+                                            Dim d As FRMVESEPA = CType(f, FRMVESEPA)
+                                            d.ActiveControl = d.edNumero
+                                            d.edNumero.Text = "-3"
+                                            d.cmdOk.PerformClick()
+                                            aVisto = {d.bOk, d.edNumero.Text}
+                                            d.cmdAnnulla.PerformClick()
+                                          End Sub)
+    Assert.That(aVisto, [Is].EqualTo({False, "1"}))
+    Assert.That(oApp.Messaggi, [Is].EqualTo({"Valore non valido: inserire un numero compreso tra 0 e 999999999."}))
+  End Sub
+
+  <Test>
   Public Sub CampiDiTestataEDescrizioni()
     NuovaVuota(1)
     frm.edTp_conto.Text = "999"
@@ -73,7 +118,7 @@ Public Class PackingTest
     Fuoco(1)
     frm.grvPack.SetFocusedRowCellValue(frm.mp_codart, "")
     Clic(frm.tlbRecAggiorna)
-    Assert.That(oApp.Messaggi, Has.Some.Contains("'|2|'"))
+    Assert.That(oApp.Messaggi, Has.Some.EqualTo("Il codice articolo non è valido sulla riga '2'."))
     Clic(frm.tlbRecCancella)
     Assert.That(frm.grvPack.RowCount, [Is].EqualTo(1))
     Clic(frm.tlbRecAggiorna)

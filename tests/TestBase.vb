@@ -117,6 +117,7 @@ Public MustInherit Class TestBase
     Return Sub(f)
              Dim d As FRMVESEPA = CType(f, FRMVESEPA)
              If strTipo <> "" Then d.edTipo.Text = strTipo
+             d.ActiveControl = d.edNumero
              d.edNumero.Text = CStr(lNumero)
              d.cmdOk.PerformClick()
              If Not d.bOk Then d.cmdAnnulla.PerformClick()
