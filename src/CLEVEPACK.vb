@@ -19,6 +19,7 @@ Public Class CLEVEPACK
   Public lIncremContatoreRiga As Decimal = 1
   Public dMaxRiga As Decimal
   Public strTipoRilevaMisure As String = "0"
+  Public lOrdinamentoNuoveRighe As Integer
 
   Public lNumPack As Integer
   Public lAnnoPack As Integer
@@ -338,6 +339,12 @@ Public Class CLEVEPACK
     dsShared = ds
     AddHandler ds.Tables("MOVPAC").TableNewRow, AddressOf MovPac_TableNewRow
     AddHandler ds.Tables("MOVPAC").ColumnChanging, AddressOf MovPac_ColumnChanging
+    Ordina()
+  End Sub
+
+  ''' <summary>With OrdinamentoNuoveRighe = 1 the rows of the list are shown by package code, a row confirmed taking its place.</summary>
+  Protected Sub Ordina()
+    If dsShared IsNot Nothing AndAlso dsShared.Tables.Contains("MOVPAC") Then dsShared.Tables("MOVPAC").DefaultView.Sort = If(lOrdinamentoNuoveRighe = 1, "mp_numpack, mp_riga", "")
   End Sub
 
   Protected Function MaxRiga(ByVal dtt As DataTable) As Decimal
@@ -472,6 +479,12 @@ Public Class CLEVEPACK
     dr("mp_mmriga") = lRiga
   End Sub
 
+  ''' <summary>The rows a new list is loaded with are its starting state; rows added to an open list stay changes.</summary>
+  Protected Function Caricate(ByVal dttMovPac As DataTable) As Boolean
+    If Not bAggiungiRighe Then dttMovPac.AcceptChanges()
+    Return True
+  End Function
+
   Protected Function SenzaRighe(ByVal dttDocu As DataTable, ByVal dttRighe As DataTable) As Boolean
     If dttDocu.Rows.Count = 0 Then
       Messaggio("ERR", "Documento di origine inesistente.")
@@ -496,16 +509,9 @@ Public Class CLEVEPACK
       Riferimento(NuovaRiga(dttMovPac, drSrc, "mm_", dRiga, lAnnoPack, strSeriePack, lNumPack, 1), strTipo, lAnno, strSerie, lNumero, CInt(drSrc("mm_riga")))
       dRiga += dIncrem
     Next
-    ' 1: le righe nuove sono ordinate per codice pacco, a parità di codice nell'ordine del documento
-    If lOrdinamentoNuoveRighe = 1 Then
-      Dim aOrdinate() As DataRow = dttMovPac.Select("", "mp_numpack, mp_riga")
-      dRiga = PrimaRiga(dIncrem)
-      For Each dr As DataRow In aOrdinate
-        dr("mp_riga") = dRiga
-        dRiga += dIncrem
-      Next
-    End If
-    Return True
+    Me.lOrdinamentoNuoveRighe = lOrdinamentoNuoveRighe
+    Ordina()
+    Return Caricate(dttMovPac)
   End Function
 
   Public Overridable Function CaricaDaOrdine(ByVal strTipo As String, ByVal lAnno As Integer, ByVal strSerie As String, ByVal lNumero As Integer,
@@ -527,7 +533,7 @@ Public Class CLEVEPACK
         dRiga += dIncrem
       Next
     Next
-    Return True
+    Return Caricate(dttMovPac)
   End Function
 
   Public Overridable Function CaricaDaPacking(ByVal lAnno As Integer, ByVal strSerie As String, ByVal lNumero As Integer, ByVal bCopiaDescrizione As Boolean,
@@ -550,7 +556,7 @@ Public Class CLEVEPACK
       Riferimento(dr, " ", lAnno, strSerie, lNumero, CInt(drSrc("mp_riga")))
       dRiga += dIncrem
     Next
-    Return True
+    Return Caricate(dttMovPac)
   End Function
 #End Region
 

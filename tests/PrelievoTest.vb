@@ -81,6 +81,39 @@ Public Class PrelievoTest
     Assert.That(Righe().Rows.Count, [Is].EqualTo(4))
   End Sub
 
+  <Test>
+  Public Sub RipristinaRigaDiUnaListaNuovaTornaAlleRigheCaricate()
+    Nuova(frm.tlbDaDocu, 1, Numero(10, "B"))
+    frm.tsPack.SelectedTabPageIndex = 1
+    Clic(frm.tlbSeleziona)
+    Clic(frm.tlbDividi)
+    Fuoco(2)
+    Clic(frm.tlbRecRipristina)
+    Assert.That(Colonne("mp_riga", "mp_codart", "mp_colli"), [Is].EqualTo({"10|A1|2", "20|M1|1"}))
+    ' le righe aggiunte poi da un altro documento sono modifiche: vanno con le altre
+    ConDialoghi(Sub() Clic(frm.tlbAggiungiRighe), Numero(10, "B"))
+    Clic(frm.tlbSeleziona)
+    Clic(frm.tlbDividi)
+    Fuoco(4)
+    Clic(frm.tlbRecRipristina)
+    Assert.That(Colonne("mp_riga", "mp_codart", "mp_colli"), [Is].EqualTo({"10|A1|2", "20|M1|1"}))
+  End Sub
+
+  <Test>
+  Public Sub OrdinamentoPerCodicePacco()
+    frm.lOrdinamentoNuoveRighe = 1
+    Nuova(frm.tlbDaDocu, 1, Numero(10, "B"))
+    Righe().Select("mp_riga = 10")(0)("mp_numpack") = "C"
+    Righe().Select("mp_riga = 20")(0)("mp_numpack") = "B"
+    frm.tsPack.SelectedTabPageIndex = 1
+    Clic(frm.tlbRecNuovo)
+    frm.grvPack.SetFocusedRowCellValue(frm.mp_numpack, "A")
+    frm.grvPack.SetFocusedRowCellValue(frm.mp_codart, "A1")
+    frm.ValidaLastControl()
+    Assert.That(Enumerable.Range(0, frm.grvPack.RowCount).Select(Function(i) frm.grvPack.GetRowCellValue(i, frm.mp_numpack) & "|" & Testo(frm.grvPack.GetRowCellValue(i, frm.mp_riga))),
+                [Is].EqualTo({"A|30", "B|20", "C|10"}))
+  End Sub
+
   <TestCase("-1", "20|15|1|10")>
   <TestCase("1", "7|0|0.7|5")>
   <TestCase("2", "0|0|0|0")>
