@@ -299,15 +299,19 @@ Namespace Global.DevExpress.XtraBars
         Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
             If m.Msg <> &H100 AndAlso m.Msg <> &H104 Then Return False
             Dim ctl As Control = Control.FromChildHandle(m.HWnd)
-            ' With no focused window (a focused control hidden, a message box closed) the keys go to the active form, and
-            ' without a window manager, that makes none active, to the only form shown; the form gets those its shortcuts leave.
+            ' With no focused window (a focused control hidden, a message box closed) the keys go to FormDeiTasti, which
+            ' gets those its shortcuts leave.
             Dim bSenzaFinestra As Boolean = ctl Is Nothing AndAlso m.HWnd = IntPtr.Zero
-            If bSenzaFinestra Then
-                Dim lstForm As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList
-                ctl = If(System.Windows.Forms.Form.ActiveForm, If(lstForm.Count = 1, lstForm(0), Nothing))
-            End If
+            If bSenzaFinestra Then ctl = FormDeiTasti()
             If ctl Is Nothing OrElse oForm Is Nothing OrElse (ctl IsNot oForm AndAlso ctl.FindForm() IsNot oForm) Then Return False
             Return RunShortcut(CType(m.WParam.ToInt32() And &HFFFF, Keys) Or Control.ModifierKeys) OrElse (bSenzaFinestra AndAlso ctl.PreProcessMessage(m))
+        End Function
+
+        ' The form keys go to when no window has the focus: the active one or, without a window manager (that makes none
+        ' active), the only form shown.
+        Friend Shared Function FormDeiTasti() As System.Windows.Forms.Form
+            Dim lstForm As List(Of System.Windows.Forms.Form) = Application.OpenForms.Cast(Of System.Windows.Forms.Form).Where(Function(f) f.Visible).ToList
+            Return If(System.Windows.Forms.Form.ActiveForm, If(lstForm.Count = 1, lstForm(0), Nothing))
         End Function
 
         ' Shortcut of an enabled, visible item: as a click.

@@ -1,10 +1,9 @@
 ' Stand-in for SendKeys as the window calls it (SendWait of "{F1}"): under Mono on X11 SendKeys sends only to a window that a
 ' window manager made active, and turns function keys into other keys. Not the framework's class: each {KEY} goes, as the
-' message loop hands a typed key, to the message filters and then to the focused control of the form shown.
+' message loop hands a typed key, to the message filters and then to the focused control of the form keys go to.
 Public NotInheritable Class SendKeys
     Public Shared Sub SendWait(ByVal strKeys As String)
-        Dim lstForm As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible).ToList
-        Dim ctl As Control = If(Form.ActiveForm, lstForm.LastOrDefault)
+        Dim ctl As Control = DevExpress.XtraBars.BarManager.FormDeiTasti()
         While TypeOf ctl Is ContainerControl AndAlso CType(ctl, ContainerControl).ActiveControl IsNot Nothing
             ctl = CType(ctl, ContainerControl).ActiveControl
         End While
