@@ -129,7 +129,7 @@ Public Class NTSGridView
     Public ReadOnly Property liListCmb As New NTSGridListCmb
     Friend drNew As DataRow
     Private oGrid As NTSGrid, oFocCol As NTSGridColumn, oPendCol As NTSGridColumn, drvTouched As DataRowView
-    Private nLastRow As Integer = -1, oLastCol As NTSGridColumn, drvLast As DataRowView, bInCellChange As Boolean, bInRowUpdate As Boolean
+    Private nLastRow As Integer = -1, oLastCol As NTSGridColumn, drvLast As DataRowView, bInCellChange As Boolean, bInRowUpdate As Boolean, bTornaIndietro As Boolean
 
     Public Property GridControl As NTSGrid
         Get
@@ -315,13 +315,14 @@ Public Class NTSGridView
         End Set
     End Property
 
-    ' Moves to the new-item row, to type a new row.
+    ' Moves to the new-item row, to type a new row; a row being typed there is left first (refused, it stays).
     Public Sub NTSNuovo(ByVal strPar As String)
         If Dgv Is Nothing OrElse Not HasNewItemRow Then Return
         CloseEditor()
+        Dim bLasciata As Boolean = drNew Is Nothing OrElse AggiungiNuova()
         oGrid.SyncRows()
         Dgv.Focus()
-        MoveTo(DataCount(), If(FocusedColumn, VisibleColumns().Find(Function(c) True)))
+        If bLasciata Then MoveTo(DataCount(), If(FocusedColumn, VisibleColumns().Find(Function(c) True)))
     End Sub
 
     Public Sub NTSDeleteRigaCorrente(ByVal bsPar As BindingSource, ByVal bFlag As Boolean, ByVal oPar As Object)
@@ -378,9 +379,9 @@ Public Class NTSGridView
         CheckFocus()
     End Sub
 
-    ' Current cell moved: BeforeRowUpdate for a changed or new row left (refused = back to it), then the focus events.
+    ' Current cell moved: BeforeRowUpdate for a changed or new row left (refused = back to it, nothing checked till then), then the focus events.
     Friend Sub CheckFocus()
-        If oGrid Is Nothing OrElse oGrid.bRebinding OrElse Dgv.CurrentCell Is Nothing OrElse bInCellChange Then Return
+        If oGrid Is Nothing OrElse oGrid.bRebinding OrElse Dgv.CurrentCell Is Nothing OrElse bInCellChange OrElse bTornaIndietro Then Return
         Dim nRow As Integer = FocusedRowHandle, oCol As NTSGridColumn = FocusedColumn, drv As DataRowView = RowView(nRow)
         Dim bRowChanged As Boolean = nRow <> nLastRow OrElse drv IsNot drvLast
         bInCellChange = True
@@ -388,7 +389,9 @@ Public Class NTSGridView
             If bRowChanged AndAlso ((drvLast Is Nothing AndAlso drNew IsNot Nothing AndAlso drv IsNot Nothing AndAlso Not AggiungiNuova()) OrElse
                                     (drvLast IsNot Nothing AndAlso drvLast Is drvTouched AndAlso Not BeforeRowUpdate(drvLast.Row, nLastRow))) Then
                 Dim drvBack As DataRowView = drvLast
+                bTornaIndietro = Dgv.IsHandleCreated
                 If Dgv.IsHandleCreated Then Dgv.BeginInvoke(New MethodInvoker(Sub()
+                                                                      bTornaIndietro = False
                                                                       Dgv.Focus()
                                                                       MoveTo(If(drvBack Is Nothing, DataCount(), List().IndexOf(drvBack)), FocusedColumn)
                                                                   End Sub))
@@ -670,6 +673,14 @@ Friend Class NTSDataGridView
     ' Enter goes to ProcessDialogKey whether or not a cell is being edited (else it moves down).
     Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
         Return keyData <> Keys.Enter AndAlso MyBase.IsInputKey(keyData)
+    End Function
+
+    ' Down on the new-item row being typed leaves it as Nuova riga does.
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+        Dim v As NTSGridView = CType(Parent, NTSGrid).MainView
+        If keyData <> Keys.Down OrElse v Is Nothing OrElse v.drNew Is Nothing OrElse CurrentCell Is Nothing OrElse CurrentCell.RowIndex <> v.DataCount() Then Return MyBase.ProcessCmdKey(msg, keyData)
+        v.NTSNuovo("")
+        Return True
     End Function
 
     Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean

@@ -2,7 +2,7 @@
 Public Class PackingTest
   Inherits TestBase
 
-  ''' <summary>A row typed in the grid: Nuova riga, then the cells, then the row is committed.</summary>
+  ''' <summary>A row typed in the grid: Nuova riga (which leaves the row typed before), then the cells.</summary>
   Private Sub RigaGriglia(ByVal strCodart As String, ByVal dColli As Decimal, ByVal dQuant As Decimal, Optional ByVal dPeso As Decimal = 0)
     frm.tsPack.SelectedTabPageIndex = 1
     Clic(frm.tlbRecNuovo)
@@ -10,7 +10,12 @@ Public Class PackingTest
     frm.grvPack.SetFocusedRowCellValue(frm.mp_colli, dColli)
     frm.grvPack.SetFocusedRowCellValue(frm.mp_quant, dQuant)
     frm.grvPack.SetFocusedRowCellValue(frm.mp_peso, dPeso)
-    frm.ValidaLastControl()
+  End Sub
+
+  Private Sub Tasto(ByVal k As Keys)
+    Dim dgv As DataGridView = frm.grPack.Controls.OfType(Of DataGridView).First
+    dgv.PreProcessMessage(Message.Create(dgv.Handle, &H100, New IntPtr(k), IntPtr.Zero))
+    Application.DoEvents()
   End Sub
 
   Private Sub Salva(Optional ByVal bChiudi As Boolean = False)
@@ -29,7 +34,10 @@ Public Class PackingTest
     Assert.That({frm.pnTestata.Visible, frm.tlbSalva.Enabled, frm.tlbNuovo.Enabled}, [Is].EqualTo({True, True, False}))
     RigaGriglia("A1", 2, 10)
     RigaGriglia("M1", 1, 1)
-    Assert.That(frm.grvPack.RowCount, [Is].EqualTo(2))
+    ' Giù lascia la riga digitata come Nuova riga: entra, e sotto c'è la riga nuova vuota, pronta
+    Tasto(Keys.Down)
+    Assert.That({frm.grvPack.RowCount, frm.grvPack.FocusedRowHandle}, [Is].EqualTo({2, 2}))
+    Assert.That({frm.grvPack.NTSGetCurrentDataRow Is Nothing, frm.grvPack.FocusedColumn Is frm.mp_numpack}, [Is].EqualTo({True, True}))
     Assert.That(Righe().Select("", "mp_riga").Select(Function(r) r("mp_riga") & r("mp_codart") & r("mp_descr") & r("mp_unmis") & r("xx_selez")),
                 [Is].EqualTo({"1A1Articolo unoPZN", "2M1Articolo con matricolaPZN"}))
     Assert.That(oApp.Messaggi, [Is].Empty)
@@ -44,8 +52,13 @@ Public Class PackingTest
     Salva()
     Assert.That(oApp.Messaggi, Has.Some.EqualTo("Il codice articolo non è valido sulla riga '2'."))
     Assert.That(Leggi("SELECT mp_codart FROM movpac WHERE codditt = @p0", DITTA).Select().Select(Function(r) r(0)), [Is].EqualTo({"A1"}))
+    ' lasciata con un clic su un'altra riga: un messaggio solo, e il fuoco torna sulla riga digitata
+    oApp.Messaggi.Clear()
+    Fuoco(0)
+    Application.DoEvents()
+    Assert.That(oApp.Messaggi, [Is].EqualTo({"Il codice articolo non è valido sulla riga '2'."}))
     ' resta da completare sulla riga nuova; con l'articolo entra nella lista
-    Assert.That({frm.grvPack.RowCount, Righe().Rows.Count}, [Is].EqualTo({1, 1}))
+    Assert.That({frm.grvPack.RowCount, Righe().Rows.Count, frm.grvPack.FocusedRowHandle}, [Is].EqualTo({1, 1, 1}))
     Assert.That(frm.grvPack.GetFocusedRowCellValue(frm.mp_numpack), [Is].EqualTo("P9"))
     frm.grvPack.SetFocusedRowCellValue(frm.mp_codart, "A1")
     Assert.That(frm.ValidaLastControl(), [Is].True)
@@ -60,7 +73,7 @@ Public Class PackingTest
     frm.grvPack.SetFocusedRowCellValue(frm.mp_numpack, "P1")
     Dim dgv As DataGridView = frm.grPack.Controls.OfType(Of DataGridView).First
     Dim nCol As Integer = dgv.CurrentCell.ColumnIndex
-    dgv.PreProcessMessage(Message.Create(dgv.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
+    Tasto(Keys.Enter)
     Assert.That({dgv.CurrentCell.RowIndex, dgv.CurrentCell.ColumnIndex, Righe().Rows.Count}, [Is].EqualTo({0, nCol + 1, 0}))
   End Sub
 
@@ -115,6 +128,7 @@ Public Class PackingTest
     RigaGriglia("A1", 2, 10)
     RigaGriglia("A1", 1, 1)
     ' Salva riga rifiuta il codice articolo vuoto, con il numero della riga
+    Fuoco(0)
     Fuoco(1)
     frm.grvPack.SetFocusedRowCellValue(frm.mp_codart, "")
     Clic(frm.tlbRecAggiorna)
@@ -139,6 +153,7 @@ Public Class PackingTest
     NuovaVuota(1)
     RigaGriglia("A1", 2, 10, 3.5D)
     RigaGriglia("A1", 3, 1, 1.25D)
+    Clic(frm.tlbRecNuovo)
     frm.tsPack.SelectedTabPageIndex = 2
     Assert.That({frm.edTp_totcoll.NTSTextDB, frm.edTp_peso.NTSTextDB}.Select(Function(s) CDec(s)), [Is].EqualTo({5D, 4.75D}))
     frm.ckTp_sblocca.Checked = True
