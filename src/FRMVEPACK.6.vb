@@ -64,20 +64,17 @@ Partial Public Class FRMVEPACK
 
   ''' <summary>
   ''' Rows keep the change state they had before the select flag was written, so selecting or
-  ''' clearing every row does not turn Unchanged rows into edits. Added rows are set back to
-  ''' Added, so they are still inserted. A Modified row stays Modified, but after AcceptChanges
-  ''' its original values equal its current ones.
+  ''' clearing every row does not turn Unchanged rows into edits. Added and Modified rows keep
+  ''' their original values, so they are still inserted or can still be restored. Deleted rows
+  ''' are left as they are.
   ''' </summary>
   Public Overridable Sub SelDeselTutto(ByVal strValore As String)
     Try
       For Each dr As DataRow In dsPack.Tables("MOVPAC").Rows
         Dim stato As DataRowState = dr.RowState
+        If stato = DataRowState.Deleted Then Continue For
         dr("xx_selez") = strValore
-        dr.AcceptChanges()
-        Select Case stato
-          Case DataRowState.Added : dr.SetAdded()
-          Case DataRowState.Modified : dr.SetModified()
-        End Select
+        If stato = DataRowState.Unchanged Then dr.AcceptChanges()
       Next
     Catch ex As Exception
       Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -96,8 +93,6 @@ Partial Public Class FRMVEPACK
     Dim frmPacking As FRMVESEPA = Nothing
     Dim bCopiaDescrizione As Boolean
     Try
-      ' This is set before the dialog, so it stays True even when the user cancels.
-      bNuovo = True
       'apertura maschera di richiesta dati(anno/serie/numero nuovo packing)
       frmAsk = NTSNewFormModal("FRMVESEPA")
       If frmAsk.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
@@ -109,6 +104,7 @@ Partial Public Class FRMVEPACK
       frmAsk.strTipoForm = "N"
       frmAsk.ShowDialog(Me)
       If frmAsk.bOk = True Then
+        bNuovo = True
         lNumPack = frmAsk.lNumero
         strSeriePack = frmAsk.strSerie
         lAnnoPack = frmAsk.lAnno
@@ -272,7 +268,6 @@ Partial Public Class FRMVEPACK
               Exit Sub
             End If
             MostraControlli()
-            DecodificaTipo()
             dcMovPac = New BindingSource
             dcTestPac = New BindingSource
             dsPack = New DataSet
@@ -313,6 +308,7 @@ Partial Public Class FRMVEPACK
             oClePack.strTp_mmserie = frmPacking.strSerie
             oClePack.lTp_mmnumdoc = frmPacking.lNumero
             CreaTitolo()
+            DecodificaTipo()
             grPack.DataSource = dcMovPac
             GctlApplicaDefaultValue(False)
             SalvaMovpac()
@@ -395,7 +391,6 @@ Partial Public Class FRMVEPACK
     Dim frmAsk As FRMVESEPA = Nothing
     Dim strKey As String = ""
     Try
-      bNuovo = False
       'apertura maschera di richiesta dati(anno/serie/numero packing da aprire)
       frmAsk = NTSNewFormModal("FRMVESEPA")
       If frmAsk.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
@@ -404,12 +399,11 @@ Partial Public Class FRMVEPACK
       frmAsk.InitEntity(oClePack)
       frmAsk.strTipoForm = "A"
       frmAsk.ShowDialog(Me)
-      ' These keys are read before bOk is checked, so a cancelled dialog still replaces the
-      ' current keys.
-      lAnnoPack = frmAsk.lAnno
-      strSeriePack = frmAsk.strSerie
-      lNumPack = frmAsk.lNumero
       If frmAsk.bOk = True Then
+        bNuovo = False
+        lAnnoPack = frmAsk.lAnno
+        strSeriePack = frmAsk.strSerie
+        lNumPack = frmAsk.lNumero
         MostraControlli()
         If Not oClePack.ApriPac(DittaCorrente, lAnnoPack, strSeriePack, lNumPack, dsPack) Then
           Exit Sub

@@ -74,7 +74,7 @@ Partial Public Class FRMVEPACK
 
 				' The unit list is rebuilt only while the unit column has focus and the row has a
 				' non-blank article code. Otherwise the combo keeps the generic dttUm list.
-				If grvPack.FocusedColumn.Name = "mp_unmis" And grvPack.GetFocusedRowCellValue(mp_codart).ToString <> "" And NTSCStr(grvPack.GetFocusedRowCellValue(mp_codart)).Trim <> "" Then
+				If grvPack.FocusedColumn.Name = "mp_unmis" AndAlso NTSCStr(grvPack.GetFocusedRowCellValue(mp_codart)) <> "" AndAlso NTSCStr(grvPack.GetFocusedRowCellValue(mp_codart)).Trim <> "" Then
 
 					grvPack.liListCmb.Visible = False
 					grPack.Refresh()

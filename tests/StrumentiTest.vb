@@ -33,11 +33,15 @@ Public Class StrumentiTest
   <Test>
   Public Sub SelezionaEDeselezionaTutto()
     Righe().Rows(1)("mp_note") = "x"
+    ' una riga cancellata prima non ferma la selezione delle altre
+    Fuoco(0)
+    Clic(frm.tlbRecCancella)
     Clic(frm.tlbSeleziona)
-    Assert.That(Colonne("xx_selez"), [Is].EqualTo({"S", "S", "S"}))
-    Assert.That(Righe().Select().Select(Function(r) r.RowState), [Is].EqualTo({DataRowState.Unchanged, DataRowState.Modified, DataRowState.Unchanged}))
+    Assert.That(Colonne("xx_selez"), [Is].EqualTo({"S", "S"}))
+    Assert.That(Righe().Select().Select(Function(r) r.RowState), [Is].EqualTo({DataRowState.Modified, DataRowState.Unchanged}))
     Clic(frm.tlbDeseleziona)
-    Assert.That(Colonne("xx_selez"), [Is].EqualTo({"N", "N", "N"}))
+    Assert.That(Colonne("xx_selez"), [Is].EqualTo({"N", "N"}))
+    Assert.That(oApp.Messaggi, [Is].EqualTo({"Eliminare la riga corrente?"}))
   End Sub
 
   <Test>
