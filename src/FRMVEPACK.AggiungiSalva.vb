@@ -17,7 +17,6 @@ Partial Public Class FRMVEPACK
     ''' and then snapshots through SalvaMovpac.
     ''' </summary>
     Public Overridable Sub Aggiungi()
-        Dim frmTmp As FRMVESEPA = Nothing
         Dim frmSelTes As FRMVESEB1 = Nothing
         Dim frmSelOrd As FRMVEPROR = Nothing
         Dim frmSelPack As FRMVESEPA = Nothing
@@ -122,12 +121,10 @@ Partial Public Class FRMVEPACK
         Catch ex As Exception
             ' Errors are logged and shown by GestError, then swallowed, so the caller sees a
             ' normal return.
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
             ' Finally also runs on the Exit Sub paths, so whichever selection form was created is
             ' disposed however the branch ended.
-            If Not frmTmp Is Nothing Then frmTmp.Dispose()
-            frmTmp = Nothing
             If Not frmSelTes Is Nothing Then frmSelTes.Dispose()
             frmSelTes = Nothing
             If Not frmSelOrd Is Nothing Then frmSelOrd.Dispose()
@@ -185,7 +182,7 @@ Partial Public Class FRMVEPACK
 
             Return True
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Function
 
@@ -248,7 +245,7 @@ Partial Public Class FRMVEPACK
             Return True
 
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
 
     End Function
@@ -350,7 +347,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
         End Try
 
@@ -442,7 +439,7 @@ Partial Public Class FRMVEPACK
             tsPack.SelectedTabPageIndex = 0
 
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
 
     End Sub
@@ -466,7 +463,7 @@ Partial Public Class FRMVEPACK
 
             End Select
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -488,7 +485,7 @@ Partial Public Class FRMVEPACK
                 edTp_totcoll.Enabled = False
             End If
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -498,7 +495,7 @@ Partial Public Class FRMVEPACK
             ' message.
             oClePack.LeggiDescr(edTp_codvett.Text, "TABVETT", lbDescVet.Text, "")
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
         End Try
     End Sub
@@ -507,7 +504,7 @@ Partial Public Class FRMVEPACK
         Try
             oClePack.LeggiDescr(edTp_codvett2.Text, "TABVETT", lbDescvett2.Text, "")
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 
         End Try
     End Sub
@@ -524,7 +521,7 @@ Partial Public Class FRMVEPACK
                 lbDescdest1.Text = strDicitura
             End If
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -539,7 +536,7 @@ Partial Public Class FRMVEPACK
                 lbDescdest2.Text = strDicitura
             End If
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -552,7 +549,7 @@ Partial Public Class FRMVEPACK
                 lbDescrizione.Text = ""
             End If
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -590,7 +587,7 @@ Partial Public Class FRMVEPACK
                     CalcolaTotali()
                 End If
             Catch ex As Exception
-                Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+                GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
             End Try
         Finally
             ' The cursor is reset even when the page handling fails.
@@ -609,7 +606,7 @@ Partial Public Class FRMVEPACK
                 edTp_mmserie.Text = strSerieSistemata
             End If
         Catch ex As Exception
-            Dim myerr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 

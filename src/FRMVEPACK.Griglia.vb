@@ -13,7 +13,7 @@ Partial Public Class FRMVEPACK
 			' stays in edit instead of being committed.
 			If Not SalvaMovpac() Then e.Allow = False
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 
@@ -29,7 +29,7 @@ Partial Public Class FRMVEPACK
 			End If
 
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 
@@ -37,7 +37,7 @@ Partial Public Class FRMVEPACK
 		Try
 			GrvPack_RowColChange()
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 
@@ -110,7 +110,7 @@ Partial Public Class FRMVEPACK
 
 			Return True
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 
 	End Function
@@ -142,7 +142,7 @@ Partial Public Class FRMVEPACK
 				edTp_totvolume.NTSTextDB = NTSCStr(Volume)
 			End If
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 
 	End Sub
@@ -194,7 +194,7 @@ Partial Public Class FRMVEPACK
 			oClePack.LeggiDescr(edTp_coddest2.Text, "DESTDIV", lbDescdest2.Text, edTp_conto.Text)
 
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 
@@ -214,7 +214,7 @@ Partial Public Class FRMVEPACK
 				lbTitolo.Text = lbTitolo.Text & " - " & edTp_conto.Text & ": " & strDescConto
 			End If
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 
@@ -272,7 +272,7 @@ Partial Public Class FRMVEPACK
 			End If
 
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		Finally
 			' Runs on every path, including the exit after a failed Init, so the modal form is
 			' always disposed.
@@ -294,7 +294,7 @@ Partial Public Class FRMVEPACK
 			' the focused row is set.
 			grvPack.SetFocusedRowCellValue(mp_numpack, strPrefissoNumeroPacco & NTSCStr(lNumImp).PadLeft(9, "0"c))
 		Catch ex As Exception
-			Dim strErrore As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+			GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
 		End Try
 	End Sub
 

@@ -126,7 +126,7 @@ Partial Public Class FRMVEPACK
         Catch ex As Exception
             ' On error the remaining setup steps are skipped. The closing InitControlsBeginEndInit
             ' below still runs.
-            Dim ret As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
         Me.InitControlsBeginEndInit(Me, True)
     End Sub
@@ -223,14 +223,13 @@ Partial Public Class FRMVEPACK
         Catch ex As Exception
             ' Errors are logged and the form still opens, possibly with only part of its settings
             ' loaded.
-            Dim Source As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
             dttAziende.Clear()
         End Try
     End Sub
 
     Public Overridable Sub FRMVEPACK_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim strPrelevaDati As String = ""
         Try
             ' If Ripristina fails, the close is cancelled. The toolbar choices below are still
             ' saved, even when the form stays open.
@@ -258,7 +257,7 @@ Partial Public Class FRMVEPACK
             ' or any other value.
             oMenu.SaveSettingBus("BSVEPACK", "RECENT", ".", "RilevaMisVol", oClePack.strTipoRilevaMisure, " ", "NS.", "...", "...")
         Catch ex As Exception
-            Dim Source As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -304,7 +303,7 @@ Partial Public Class FRMVEPACK
             ' dcTestPac.
             NTSFormAddDataBinding(dcTestPac, Me)
         Catch ex As Exception
-            Dim Source As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 

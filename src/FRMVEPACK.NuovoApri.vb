@@ -14,7 +14,7 @@ Partial Public Class FRMVEPACK
       tlbNonRilevare.Down = False
       tlbMisurea1.Down = True
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Sub
   Public Overridable Sub tlbRileva_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRileva.ItemClick
@@ -24,7 +24,7 @@ Partial Public Class FRMVEPACK
       tlbNonRilevare.Down = False
       tlbMisurea1.Down = False
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Sub
   Public Overridable Sub tlbRilevaDaDoc_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRilevaDaDoc.ItemClick
@@ -34,7 +34,7 @@ Partial Public Class FRMVEPACK
       tlbNonRilevare.Down = False
       tlbMisurea1.Down = False
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Sub
   Public Overridable Sub tlbNonRilevare_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNonRilevare.ItemClick
@@ -44,7 +44,7 @@ Partial Public Class FRMVEPACK
       tlbNonRilevare.Down = True
       tlbMisurea1.Down = False
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Sub
   ''' <summary>
@@ -56,7 +56,7 @@ Partial Public Class FRMVEPACK
       oClePack.bAggiungiRighe = True
       Aggiungi()
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     Finally
       oClePack.bAggiungiRighe = False
     End Try
@@ -77,7 +77,7 @@ Partial Public Class FRMVEPACK
         If stato = DataRowState.Unchanged Then dr.AcceptChanges()
       Next
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Sub
   ''' <summary>
@@ -361,7 +361,7 @@ Partial Public Class FRMVEPACK
         End If
       End If
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     Finally
       ' Finally also runs after every Exit Sub inside the Try, so each dialog opened so far is
       ' disposed on every path.
@@ -389,7 +389,6 @@ Partial Public Class FRMVEPACK
   ''' </summary>
   Public Overridable Sub Apri()
     Dim frmAsk As FRMVESEPA = Nothing
-    Dim strKey As String = ""
     Try
       'apertura maschera di richiesta dati(anno/serie/numero packing da aprire)
       frmAsk = NTSNewFormModal("FRMVESEPA")
@@ -423,7 +422,7 @@ Partial Public Class FRMVEPACK
         SalvaMovpac()
       End If
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     Finally
       If frmAsk Is Nothing = False Then
         frmAsk.Dispose()
@@ -464,7 +463,7 @@ Partial Public Class FRMVEPACK
       End Select
       Ripristina = True
     Catch ex As Exception
-      Dim strError As String = CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+      CLN__STD.GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
   End Function
 

@@ -10,12 +10,10 @@ Partial Public Class FRMVEPACK
         Dim nInd As Integer
         Dim nField As Integer
         Dim aFormule As Object
-        Dim nRet As Integer
         Dim strRep As String = "BSVEPACK.RPT"
         Dim strSelect As String
         Dim NomeReport As String = "Packing List"
         Dim Gruppo As String = "Reports1"
-        nRet = 0
 
         Try
 
@@ -53,14 +51,14 @@ Partial Public Class FRMVEPACK
 
                 If nInd = 1 Then
                     'Report Periferiche v.9.01
-                    nRet = oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), strSelect)
-                    nRet = oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
+                    oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), strSelect)
+                    oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
 
                 Else
 
                     If Trim(NTSCStr(aFormule(2, nInd))) <> "" Then
                         'Report Periferiche v.9.01
-                        nRet = oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(2, nInd)), strSelect))
+                        oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(2, nInd)), strSelect))
                     End If
 
                     ' Rows 3 to 12 hold formula names, and rows 13 to 22 hold their expressions.
@@ -70,12 +68,12 @@ Partial Public Class FRMVEPACK
                         'V. 1.91
                         If Trim(NTSCStr(aFormule(nField, nInd))) <> "" Then
                             'Report Periferiche v.9.01
-                            nRet = oMenu.PESetFormula(NTSCInt(aFormule(0, nInd)), NTSCStr(aFormule(nField, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(nField + 10, nInd)), ""))
+                            oMenu.PESetFormula(NTSCInt(aFormule(0, nInd)), NTSCStr(aFormule(nField, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(nField + 10, nInd)), ""))
                         End If
                     Next nField
 
                     'Report Periferiche v.9.01
-                    nRet = oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
+                    oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
 
                 End If
             Next nInd
@@ -93,14 +91,14 @@ Partial Public Class FRMVEPACK
 
                     If nInd = 1 Then
                         'Report Periferiche v.9.01
-                        nRet = oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), strSelect)
-                        nRet = oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
+                        oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), strSelect)
+                        oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
 
                     Else
 
                         If Trim(NTSCStr(aFormule(2, nInd))) <> "" Then
                             'Report Periferiche v.9.01
-                            nRet = oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(2, nInd)), strSelect))
+                            oMenu.PESetSelectionFormula(NTSCInt(aFormule(0, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(2, nInd)), strSelect))
                         End If
 
                         For nField = 3 To 12
@@ -108,12 +106,12 @@ Partial Public Class FRMVEPACK
                             'V. 1.91
                             If Trim(NTSCStr(aFormule(nField, nInd))) <> "" Then
                                 'Report Periferiche v.9.01
-                                nRet = oMenu.PESetFormula(NTSCInt(aFormule(0, nInd)), NTSCStr(aFormule(nField, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(nField + 10, nInd)), ""))
+                                oMenu.PESetFormula(NTSCInt(aFormule(0, nInd)), NTSCStr(aFormule(nField, nInd)), CrpeResolveFormula(Me, NTSCStr(aFormule(nField + 10, nInd)), ""))
                             End If
                         Next nField
 
                         'Report Periferiche v.9.01
-                        nRet = oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
+                        oMenu.ReportPEVai(NTSCInt(aFormule(0, nInd)))
 
                     End If
                 Next nInd
@@ -138,9 +136,7 @@ Partial Public Class FRMVEPACK
         Dim dtb As New DataTable
         Dim oCleRunChild As CLE__CLDP = Nothing
         Dim strParamFoFo As String = ""
-        Dim CampoParamFoFo As String = ""
         Dim strQuery_DataTable As String = ""
-        Dim strQuery As String = ""
 
         Try
 
@@ -148,10 +144,9 @@ Partial Public Class FRMVEPACK
             If Not Salva() Then Exit Sub
 
             strQuery_DataTable = oClePack.GetQueryStampaPdf(lAnnoPack, strSeriePack, lNumPack)
-            strQuery = strQuery_DataTable
 
             ' If the query is empty, the routine exits before the PDF window opens.
-            If strQuery_DataTable = "" Or strQuery = "" Then Exit Sub
+            If strQuery_DataTable = "" Then Exit Sub
 
             '-- INIT TABELLA
             dtb.Columns.Add("name", GetType(String))
@@ -175,7 +170,6 @@ Partial Public Class FRMVEPACK
                            " AND {movpac.mp_anno}= |anno|" & _
                            " AND {movpac.mp_serie} = |serie|" & _
                            " AND {movpac.mp_numdoc} = |numdoc|"
-            CampoParamFoFo = strParamFoFo
 
             oCleRunChild = New CLE__CLDP
 
@@ -184,9 +178,9 @@ Partial Public Class FRMVEPACK
                 .Ditta = DittaCorrente
                 .strPar1 = "BSVEPACK"
                 .strPar2 = strParamFoFo
-                .strPar3 = CampoParamFoFo
+                .strPar3 = strParamFoFo
                 .strPar4 = strQuery_DataTable
-                .strPar5 = strQuery
+                .strPar5 = strQuery_DataTable
                 .strParam = "Stampa Packing List"
                 .ctlPar1 = Me
                 .ctlPar2 = dtb

@@ -21,7 +21,7 @@ Partial Public Class FRMVEPACK
             Nuovo()
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -35,7 +35,7 @@ Partial Public Class FRMVEPACK
             If xx_selez.Visible Then grvPack.FocusedColumn = xx_selez
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -45,7 +45,7 @@ Partial Public Class FRMVEPACK
             Salva()
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -53,7 +53,7 @@ Partial Public Class FRMVEPACK
         Handles tlbCancella.ItemClick
         Dim bCallYeah As Boolean = False
         Dim msgRes As DialogResult
-        Dim ex As Exception, strErr As String
+        Dim ex As Exception
         Try
             ' The confirmation defaults to Yes.
             msgRes = oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128605257529062500, "Confermare la cancellazione del record?"))
@@ -102,7 +102,7 @@ Partial Public Class FRMVEPACK
             If bCallYeah Then
                 NTSFormAddDataBinding(dcTestPac, Me)
             End If
-            strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -112,7 +112,7 @@ Partial Public Class FRMVEPACK
             Ripristina()
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -163,7 +163,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class FRMVEPACK
             SalvaMovpac()
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -183,14 +183,14 @@ Partial Public Class FRMVEPACK
             grvPack.NTSNuovo("")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
     Public Overridable Sub tlbRecCancella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) _
         Handles tlbRecCancella.ItemClick
         Dim nCanc As Integer
-        Dim ex As Exception, strErr As String
+        Dim ex As Exception
         Try
             If grvPack.NTSGetCurrentDataRow Is Nothing Then Exit Sub
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128710447775337910, "Eliminare la riga corrente?")) = DialogResult.Yes Then
@@ -207,7 +207,7 @@ Partial Public Class FRMVEPACK
             If xx_selez.Visible Then grvPack.FocusedColumn = xx_selez
 
         Catch ex
-            strErr = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
 
     End Sub
@@ -241,7 +241,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -257,7 +257,7 @@ Partial Public Class FRMVEPACK
         Try
             Me.Close()
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -276,7 +276,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -292,7 +292,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -308,7 +308,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -324,7 +324,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -336,7 +336,7 @@ Partial Public Class FRMVEPACK
             SelDeselTutto("S")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -346,7 +346,7 @@ Partial Public Class FRMVEPACK
             SelDeselTutto("N")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -356,14 +356,13 @@ Partial Public Class FRMVEPACK
             oMenu.ReportImposta(Me)
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
     Public Overridable Sub tlbDividi_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) _
         Handles tlbDividi.ItemClick
         Dim drView() As DataRow
-        Dim dtNew As New DataTable
 
         Try
             ' bInDividi is True only while Dividi runs.
@@ -380,7 +379,7 @@ Partial Public Class FRMVEPACK
             End If
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         Finally
             ' Finally also runs on the Exit Sub taken when nothing is selected, so bInDividi never
             ' stays True after a split attempt.
@@ -396,7 +395,7 @@ Partial Public Class FRMVEPACK
         Try
             Imposta()
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -405,7 +404,7 @@ Partial Public Class FRMVEPACK
         Try
             Genera()
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -417,7 +416,7 @@ Partial Public Class FRMVEPACK
             Stampa(1, "L")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -427,7 +426,7 @@ Partial Public Class FRMVEPACK
             Stampa(0, "L")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -437,7 +436,7 @@ Partial Public Class FRMVEPACK
             StampaPdf()
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -447,7 +446,7 @@ Partial Public Class FRMVEPACK
             Stampa(1, "E")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -457,7 +456,7 @@ Partial Public Class FRMVEPACK
             Stampa(1, "A")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -467,7 +466,7 @@ Partial Public Class FRMVEPACK
             Stampa(0, "E")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -477,7 +476,7 @@ Partial Public Class FRMVEPACK
             Stampa(0, "A")
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
@@ -534,7 +533,7 @@ Partial Public Class FRMVEPACK
             Next
 
         Catch ex As Exception
-            Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
+            GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
 
