@@ -54,9 +54,9 @@ Partial Public Class FRMVEPACK
             Me.edTp_totcoll.NTSSetParam(Me.oMenu, Me.oApp.Tr(Me, 128695949936844131, "Totale colli"), Me.oApp.FormatQta, 9, 0, 999999999)
             Me.edTp_coddest2.NTSSetParamTabe(Me.oMenu, Me.oApp.Tr(Me, 128695949938094139, "Destinazione Diversa 2"), 8)
             ' Both destination fields are linked to edTp_conto, the customer/supplier field.
-            CType(Me.edTp_coddest2, SytaVan.NTSTextBox).CliePerDestdiv = Me.edTp_conto
+            Me.edTp_coddest2.CliePerDestdiv = Me.edTp_conto
             Me.edTp_coddest.NTSSetParamTabe(Me.oMenu, Me.oApp.Tr(Me, 128695949938250390, "Destinazione Diversa 1"), 8)
-            CType(Me.edTp_coddest, SytaVan.NTSTextBox).CliePerDestdiv = Me.edTp_conto
+            Me.edTp_coddest.CliePerDestdiv = Me.edTp_conto
             Me.edTp_codvett2.NTSSetParamTabe(Me.oMenu, Me.oApp.Tr(Me, 128695949938406641, "Codice vettore 2"), 304)
             Me.edTp_codvett.NTSSetParamTabe(Me.oMenu, Me.oApp.Tr(Me, 128695949938562892, "Codice vettore"), 304)
             Me.edTp_note.NTSSetParam(Me.oMenu, Me.oApp.Tr(Me, 128695949939187896, "Note"), 0, True)
@@ -280,24 +280,24 @@ Partial Public Class FRMVEPACK
             NTSFormClearDataBinding(Me)
             '***************************************************************************************************************
             '************** Documento Testata
-            CType(edTp_mmnumdoc, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_mmnumdoc"
-            CType(edTp_mmserie, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_mmserie"
-            CType(edTp_mmtipork, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_mmtipork"
-            CType(edTp_mmanno, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_mmanno"
-            CType(edTp_riferim, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_riferim"
-            CType(edTp_conto, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_conto"
-            CType(edTp_datdoc, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_datdoc"
+            edTp_mmnumdoc.NTSDbField = "testpac.tp_mmnumdoc"
+            edTp_mmserie.NTSDbField = "testpac.tp_mmserie"
+            edTp_mmtipork.NTSDbField = "testpac.tp_mmtipork"
+            edTp_mmanno.NTSDbField = "testpac.tp_mmanno"
+            edTp_riferim.NTSDbField = "testpac.tp_riferim"
+            edTp_conto.NTSDbField = "testpac.tp_conto"
+            edTp_datdoc.NTSDbField = "testpac.tp_datdoc"
             ' The checkbox binds through its NTSText box, so the field holds "S" or "N" as set in
             ' InitControls.
-            CType(ckTp_sblocca.NTSText, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_sblocca"
-            CType(edTp_totvolume, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_totvolume"
-            CType(edTp_peso, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_peso"
-            CType(edTp_pesonetto, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_pesonetto"
-            CType(edTp_totcoll, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_totcoll"
-            CType(edTp_coddest2, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_coddest2"
-            CType(edTp_coddest, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_coddest"
-            CType(edTp_codvett2, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_codvett2"
-            CType(edTp_codvett, SytaVan.NTSTextBox).NTSDbField = "testpac.tp_codvett"
+            ckTp_sblocca.NTSText.NTSDbField = "testpac.tp_sblocca"
+            edTp_totvolume.NTSDbField = "testpac.tp_totvolume"
+            edTp_peso.NTSDbField = "testpac.tp_peso"
+            edTp_pesonetto.NTSDbField = "testpac.tp_pesonetto"
+            edTp_totcoll.NTSDbField = "testpac.tp_totcoll"
+            edTp_coddest2.NTSDbField = "testpac.tp_coddest2"
+            edTp_coddest.NTSDbField = "testpac.tp_coddest"
+            edTp_codvett2.NTSDbField = "testpac.tp_codvett2"
+            edTp_codvett.NTSDbField = "testpac.tp_codvett"
             edTp_note.NTSDbField = "testpac.tp_note"
             ' Every NTSDbField above must be assigned before this call, which attaches them to
             ' dcTestPac.
