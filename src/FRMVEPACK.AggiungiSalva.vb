@@ -21,10 +21,10 @@ Partial Public Class FRMVEPACK
         Dim frmSelOrd As FRMVEPROR = Nothing
         Dim frmSelPack As FRMVESEPA = Nothing
         Try
-            Dim dttRigheDaConfronto As New DataTable
+            Dim dttDocu As New DataTable
 
             Dim j As Integer
-            Dim bAggQtaEvaso As Boolean
+            Dim bCopiaDescrizione As Boolean
 
             ' Adding rows to an open list keeps its bNuovo. Any other load marks the list new,
             ' which governs SalvaTestPac, renumbering and the delete button.
@@ -45,7 +45,7 @@ Partial Public Class FRMVEPACK
                     TipoRilevaMisure()
                     If Not oClePack.CaricaDaDocu(frmSelTes.strTipo, frmSelTes.lAnno, frmSelTes.strSerie, _
                                                   frmSelTes.lNumero, lOrdinamentoNuoveRighe, lIncremContatoreRiga, tlbRileva.Down, _
-                                                  dttRigheDaConfronto, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then Exit Sub
+                                                  dttDocu, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then Exit Sub
                     ' ImportRow appends copies to MOVPAC, so rows already in the grid stay and
                     ' dttMovPac acts only as a loading buffer.
                     For j = 0 To dttMovPac.Rows.Count - 1
@@ -67,7 +67,7 @@ Partial Public Class FRMVEPACK
                     TipoRilevaMisure()
                     If Not oClePack.CaricaDaOrdine(frmSelOrd.strTipo, frmSelOrd.lAnno, frmSelOrd.strSerie, _
                                                frmSelOrd.lNumero, tlbRileva.Down, bOrdMatrMultiRow, lIncremContatoreRiga, lAnnoPack, strSeriePack, _
-                                               lNumPack, dttMovPac, dttRigheDaConfronto) Then Exit Sub
+                                               lNumPack, dttMovPac, dttDocu) Then Exit Sub
                     For j = 0 To dttMovPac.Rows.Count - 1
                         dsPack.Tables("MOVPAC").ImportRow(dttMovPac.Rows(j))
                     Next
@@ -86,16 +86,16 @@ Partial Public Class FRMVEPACK
                 If frmSelPack.bOk Then
                     If Not oClePack.CreaMovPac(dttMovPac) Then Exit Sub
                     ' Yes is the default answer. The choice reaches CaricaDaPacking as
-                    ' bAggQtaEvaso.
+                    ' bCopiaDescrizione.
                     If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 128698582474314827, "Ereditare nella nuova packing list anche codice/descrizione pacco dalla precedente?")) = DialogResult.Yes Then
-                        bAggQtaEvaso = True
+                        bCopiaDescrizione = True
                     Else
-                        bAggQtaEvaso = False
+                        bCopiaDescrizione = False
                     End If
                     TipoRilevaMisure()
                     If Not oClePack.CaricaDaPacking(frmSelPack.lAnno, frmSelPack.strSerie, _
-                                               frmSelPack.lNumero, bAggQtaEvaso, lIncremContatoreRiga, tlbRileva.Down, _
-                                               dttRigheDaConfronto, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then Exit Sub
+                                               frmSelPack.lNumero, bCopiaDescrizione, lIncremContatoreRiga, tlbRileva.Down, _
+                                               dttDocu, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then Exit Sub
                     For j = 0 To dttMovPac.Rows.Count - 1
                         dsPack.Tables("MOVPAC").ImportRow(dttMovPac.Rows(j))
                     Next

@@ -17,7 +17,7 @@ Partial Public Class FRMVEPACK
 		End Try
 	End Sub
 
-	Public Overridable Sub grvCena_NTSFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvPack.NTSFocusedRowChanged
+	Public Overridable Sub grvPack_NTSFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvPack.NTSFocusedRowChanged
 		Try
 			GrvPack_RowColChange()
 
@@ -52,8 +52,8 @@ Partial Public Class FRMVEPACK
 			If dttUm Is Nothing Then Return True
 
 			Dim strUnMis As String = ""
-			Dim [MyClass] As New DataTable
-			Dim MyBS As New BindingSource
+			Dim dttUnMisArt As New DataTable
+			Dim dcUnMisArt As New BindingSource
 
 			' A focused row with no data row behind it gets the generic unit list, and its unit
 			' and selection columns are disabled.
@@ -82,27 +82,27 @@ Partial Public Class FRMVEPACK
 					strUnMis = oClePack.GetArticoUnMis(NTSCStr(grvPack.GetFocusedRowCellValue(mp_codart)))
 					' Units arrive as one string split on "§". For example, "PZ§KG" gives the rows
 					' PZ and KG. An empty string still gives one empty row.
-					Dim myArr() As String = strUnMis.Split("§"c)
-					[MyClass].Columns.Add("tb_codumis", GetType(String))
-					For x As Integer = 0 To myArr.Length - 1
-						[MyClass].Rows.Add(myArr(x))
+					Dim aUnMis() As String = strUnMis.Split("§"c)
+					dttUnMisArt.Columns.Add("tb_codumis", GetType(String))
+					For x As Integer = 0 To aUnMis.Length - 1
+						dttUnMisArt.Rows.Add(aUnMis(x))
 					Next
-					[MyClass].AcceptChanges()
-					CType(mp_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = [MyClass]
-					MyBS.DataSource = [MyClass]
-					' Positions MyBS on the unit that matches the cell, ignoring case. If none
-					' matches, MyBS stays on the last unit, because BindingSource.MoveNext does
+					dttUnMisArt.AcceptChanges()
+					CType(mp_unmis.ColumnEdit, NTSRepositoryItemComboBox).DataSource = dttUnMisArt
+					dcUnMisArt.DataSource = dttUnMisArt
+					' Positions dcUnMisArt on the unit that matches the cell, ignoring case. If none
+					' matches, dcUnMisArt stays on the last unit, because BindingSource.MoveNext does
 					' not go past the end.
-					For x As Integer = 0 To MyBS.List.Count - 1
-						If NTSCStr(CType(MyBS.Current, System.Data.DataRowView).Row("tb_codumis")).ToUpper <> NTSCStr(grvPack.GetFocusedRowCellValue(mp_unmis)).ToUpper Then
-							MyBS.MoveNext()
+					For x As Integer = 0 To dcUnMisArt.List.Count - 1
+						If NTSCStr(CType(dcUnMisArt.Current, System.Data.DataRowView).Row("tb_codumis")).ToUpper <> NTSCStr(grvPack.GetFocusedRowCellValue(mp_unmis)).ToUpper Then
+							dcUnMisArt.MoveNext()
 						Else
 							Exit For
 						End If
 					Next
 					' liListCmb gets the positioned source, so its current item is the row's
 					' present unit.
-					grvPack.liListCmb.DataSource = MyBS
+					grvPack.liListCmb.DataSource = dcUnMisArt
 					grvPack.liListCmb.Visible = True
 				End If
 

@@ -188,13 +188,13 @@ Partial Public Class FRMVEPACK
                 tlbDaPacking.Down = True
             End If
 
-            Dim nIdx As String = oMenu.GetSettingBus("BSVEPACK", "RECENT", ".", "RilevaMisVol", "0", " ", "0")
+            Dim strRilevaMisVol As String = oMenu.GetSettingBus("BSVEPACK", "RECENT", ".", "RilevaMisVol", "0", " ", "0")
             ' Any value other than "-1", "1" or "2", including a stored "0", selects tlbMisurea1.
-            If nIdx = "-1" Then
+            If strRilevaMisVol = "-1" Then
                 tlbRileva.Down = True
-            ElseIf nIdx = "1" Then
+            ElseIf strRilevaMisVol = "1" Then
                 tlbRilevaDaDoc.Down = True
-            ElseIf nIdx = "2" Then
+            ElseIf strRilevaMisVol = "2" Then
                 tlbNonRilevare.Down = True
             Else
                 Me.tlbMisurea1.Down = True

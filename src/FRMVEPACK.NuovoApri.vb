@@ -88,8 +88,8 @@ Partial Public Class FRMVEPACK
   Public Overridable Sub Nuovo()
     Dim dttDocu As New DataTable
     Dim frmAsk As FRMVESEPA = Nothing
-    Dim frmOrdini As FRMVESEB1 = Nothing
-    Dim frmBolle As FRMVEPROR = Nothing
+    Dim frmDocumenti As FRMVESEB1 = Nothing
+    Dim frmOrdini As FRMVEPROR = Nothing
     Dim frmPacking As FRMVESEPA = Nothing
     Dim bCopiaDescrizione As Boolean
     Try
@@ -113,13 +113,13 @@ Partial Public Class FRMVEPACK
         'creo il nuovo packing
         If tlbDaDocu.Down = True Then
           'importazione da Documenti
-          frmOrdini = NTSNewFormModal("FRMVESEB1")
-          If frmOrdini.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
+          frmDocumenti = NTSNewFormModal("FRMVESEB1")
+          If frmDocumenti.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
             Exit Sub
           End If
-          frmOrdini.InitEntity(oClePack)
-          frmOrdini.ShowDialog(Me)
-          If frmOrdini.bOk = True Then
+          frmDocumenti.InitEntity(oClePack)
+          frmDocumenti.ShowDialog(Me)
+          If frmDocumenti.bOk = True Then
             'inizializzo il dtMovPac
             If Not oClePack.CreaMovPac(dttMovPac) Then
               Exit Sub
@@ -127,7 +127,7 @@ Partial Public Class FRMVEPACK
             ' The load below reads tlbRileva.Down as it stands at this point, so the measure
             ' mode is set first.
             TipoRilevaMisure()
-            If Not oClePack.CaricaDaDocu(frmOrdini.strTipo, frmOrdini.lAnno, frmOrdini.strSerie, frmOrdini.lNumero, lOrdinamentoNuoveRighe, lIncremContatoreRiga, tlbRileva.Down, dttDocu, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then
+            If Not oClePack.CaricaDaDocu(frmDocumenti.strTipo, frmDocumenti.lAnno, frmDocumenti.strSerie, frmDocumenti.lNumero, lOrdinamentoNuoveRighe, lIncremContatoreRiga, tlbRileva.Down, dttDocu, lAnnoPack, strSeriePack, lNumPack, dttMovPac) Then
               Exit Sub
             End If
             MostraControlli()
@@ -165,20 +165,20 @@ Partial Public Class FRMVEPACK
               edTp_note.NTSTextDB = NTSCStr(.Item("tm_note"))
               edTp_datdoc.NTSTextDB = dtDataPack.ToShortDateString
             End With
-            edTp_mmanno.NTSTextDB = NTSCStr(frmOrdini.lAnno)
-            edTp_mmtipork.NTSTextDB = frmOrdini.strTipo
-            edTp_mmserie.NTSTextDB = frmOrdini.strSerie
-            edTp_mmnumdoc.NTSTextDB = NTSCStr(frmOrdini.lNumero)
+            edTp_mmanno.NTSTextDB = NTSCStr(frmDocumenti.lAnno)
+            edTp_mmtipork.NTSTextDB = frmDocumenti.strTipo
+            edTp_mmserie.NTSTextDB = frmDocumenti.strSerie
+            edTp_mmnumdoc.NTSTextDB = NTSCStr(frmDocumenti.lNumero)
             ' The entity gets the new keys and the source reference here, after the screen
             ' fields are filled.
             oClePack.lNumPack = lNumPack
             oClePack.lAnnoPack = lAnnoPack
             oClePack.strSeriePack = strSeriePack
             oClePack.dtDataPack = dtDataPack
-            oClePack.strTp_mmtipork = frmOrdini.strTipo
-            oClePack.nTp_mmanno = frmOrdini.lAnno
-            oClePack.strTp_mmserie = frmOrdini.strSerie
-            oClePack.lTp_mmnumdoc = frmOrdini.lNumero
+            oClePack.strTp_mmtipork = frmDocumenti.strTipo
+            oClePack.nTp_mmanno = frmDocumenti.lAnno
+            oClePack.strTp_mmserie = frmDocumenti.strSerie
+            oClePack.lTp_mmnumdoc = frmDocumenti.lNumero
             CreaTitolo()
             DecodificaTipo()
             ' The grid is bound only after the header has been filled.
@@ -188,19 +188,19 @@ Partial Public Class FRMVEPACK
           End If
         ElseIf tlbDaOrdine.Down = True Then
           'importazione da Ordini
-          frmBolle = NTSNewFormModal("FRMVEPROR")
-          If frmBolle.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
+          frmOrdini = NTSNewFormModal("FRMVEPROR")
+          If frmOrdini.Init(oMenu, Nothing, DittaCorrente, Nothing) = False Then
             Exit Sub
           End If
-          frmBolle.InitEntity(oClePack)
-          frmBolle.ShowDialog(Me)
-          If frmBolle.bOk = True Then
+          frmOrdini.InitEntity(oClePack)
+          frmOrdini.ShowDialog(Me)
+          If frmOrdini.bOk = True Then
             'inizializzo il dtMovPac
             If Not oClePack.CreaMovPac(dttMovPac) Then
               Exit Sub
             End If
             TipoRilevaMisure()
-            If Not oClePack.CaricaDaOrdine(frmBolle.strTipo, frmBolle.lAnno, frmBolle.strSerie, frmBolle.lNumero, tlbRileva.Down, bOrdMatrMultiRow, lIncremContatoreRiga, lAnnoPack, strSeriePack, lNumPack, dttMovPac, dttDocu) Then
+            If Not oClePack.CaricaDaOrdine(frmOrdini.strTipo, frmOrdini.lAnno, frmOrdini.strSerie, frmOrdini.lNumero, tlbRileva.Down, bOrdMatrMultiRow, lIncremContatoreRiga, lAnnoPack, strSeriePack, lNumPack, dttMovPac, dttDocu) Then
               Exit Sub
             End If
             MostraControlli()
@@ -228,18 +228,18 @@ Partial Public Class FRMVEPACK
               edTp_coddest2.NTSTextDB = NTSCStr(.Item("td_coddest2"))
               edTp_note.NTSTextDB = NTSCStr(.Item("td_note"))
             End With
-            edTp_mmanno.NTSTextDB = NTSCStr(frmBolle.lAnno)
-            edTp_mmtipork.NTSTextDB = frmBolle.strTipo
-            edTp_mmserie.NTSTextDB = frmBolle.strSerie
-            edTp_mmnumdoc.NTSTextDB = NTSCStr(frmBolle.lNumero)
+            edTp_mmanno.NTSTextDB = NTSCStr(frmOrdini.lAnno)
+            edTp_mmtipork.NTSTextDB = frmOrdini.strTipo
+            edTp_mmserie.NTSTextDB = frmOrdini.strSerie
+            edTp_mmnumdoc.NTSTextDB = NTSCStr(frmOrdini.lNumero)
             oClePack.lNumPack = lNumPack
             oClePack.lAnnoPack = lAnnoPack
             oClePack.strSeriePack = strSeriePack
             oClePack.dtDataPack = dtDataPack
-            oClePack.strTp_mmtipork = frmBolle.strTipo
-            oClePack.nTp_mmanno = frmBolle.lAnno
-            oClePack.strTp_mmserie = frmBolle.strSerie
-            oClePack.lTp_mmnumdoc = frmBolle.lNumero
+            oClePack.strTp_mmtipork = frmOrdini.strTipo
+            oClePack.nTp_mmanno = frmOrdini.lAnno
+            oClePack.strTp_mmserie = frmOrdini.strSerie
+            oClePack.lTp_mmnumdoc = frmOrdini.lNumero
             CreaTitolo()
             DecodificaTipo()
             grPack.DataSource = dcMovPac
@@ -369,14 +369,14 @@ Partial Public Class FRMVEPACK
         frmAsk.Dispose()
       End If
       frmAsk = Nothing
+      If frmDocumenti Is Nothing = False Then
+        frmDocumenti.Dispose()
+      End If
+      frmDocumenti = Nothing
       If frmOrdini Is Nothing = False Then
         frmOrdini.Dispose()
       End If
       frmOrdini = Nothing
-      If frmBolle Is Nothing = False Then
-        frmBolle.Dispose()
-      End If
-      frmBolle = Nothing
       If frmPacking Is Nothing = False Then
         frmPacking.Dispose()
       End If

@@ -51,7 +51,7 @@ Partial Public Class FRMVEPACK
 
     Public Overridable Sub tlbCancella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) _
         Handles tlbCancella.ItemClick
-        Dim bCallYeah As Boolean = False
+        Dim bRiagganciaBinding As Boolean = False
         Dim msgRes As DialogResult
         Dim ex As Exception
         Try
@@ -99,7 +99,7 @@ Partial Public Class FRMVEPACK
 
             End Select
         Catch ex
-            If bCallYeah Then
+            If bRiagganciaBinding Then
                 NTSFormAddDataBinding(dcTestPac, Me)
             End If
             GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
@@ -486,7 +486,7 @@ Partial Public Class FRMVEPACK
         Dim i, n, nNumPacDup As Integer
         Dim drView() As DataRow
         Dim strNumPac As String
-        Dim decRipa As Decimal
+        Dim decRiga As Decimal
         Try
             ' Only rows marked 'S' in xx_selez are duplicated. Each selected row is copied once
             ' into every new package.
@@ -503,7 +503,7 @@ Partial Public Class FRMVEPACK
             ' lIncremContatoreRiga. For example, with a max of 30, a step of 10, two selected rows
             ' and 2 packages, the new rows are 40, 50, 60 and 70. The table cannot be empty here,
             ' since at least one row was selected.
-            decRipa = NTSCDec(dsPack.Tables("MOVPAC").Compute("MAX(mp_riga)", ""))
+            decRiga = NTSCDec(dsPack.Tables("MOVPAC").Compute("MAX(mp_riga)", ""))
 
             ' drView was filled before this loop, so rows added here are never copied again within
             ' the same run.
@@ -524,8 +524,8 @@ Partial Public Class FRMVEPACK
                         ' the next split or duplicate does not pick it up again.
                         .Rows.Add(drView(i).ItemArray)
 
-                        decRipa = decRipa + lIncremContatoreRiga
-                        .Rows(.Rows.Count - 1)("mp_riga") = decRipa
+                        decRiga = decRiga + lIncremContatoreRiga
+                        .Rows(.Rows.Count - 1)("mp_riga") = decRiga
                         .Rows(.Rows.Count - 1)("mp_numpack") = strNumPac
                         .Rows(.Rows.Count - 1)("xx_selez") = "N"
                     End With
