@@ -556,9 +556,9 @@ Partial Public Class FRMVEPACK
     Public Overridable Sub tsPack_SelectedPageChanged(ByVal sender As Object, ByVal e As DevExpress.XtraTab.TabPageChangedEventArgs) Handles tsPack.SelectedPageChanged
         Try
             Try
-                ' On the second page the record and row commands go through GctlSetVisEnab. On
+                ' On the Corpo page the record and row commands go through GctlSetVisEnab. On
                 ' every other page they are only disabled.
-                If e.Page.Equals(tsPack.TabPages(1)) Then
+                If e.Page.Equals(tsCorpo) Then
                     GctlSetVisEnab(tlbRecAggiorna, False)
                     GctlSetVisEnab(tlbRecNuovo, False)
                     GctlSetVisEnab(tlbRecCancella, False)
@@ -582,8 +582,8 @@ Partial Public Class FRMVEPACK
                     tlbSeleziona.Enabled = False
                 End If
 
-                ' Totals are recomputed each time the third page is opened.
-                If e.Page.Equals(tsPack.TabPages(2)) Then
+                ' Totals are recomputed each time the Piede page is opened.
+                If e.Page.Equals(tsPiede) Then
                     CalcolaTotali()
                 End If
             Catch ex As Exception
